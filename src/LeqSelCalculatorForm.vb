@@ -111,6 +111,19 @@ Partial Public Class LeqSelCalculatorForm
     End Sub
 
     ''' <summary>
+    ''' The owner's listed readings from the first to the last chosen date and time, in time
+    ''' order; Nothing when there are none.
+    ''' </summary>
+    Private Function GetSelectedSoundDatatsets() As SoundLevelDataset()
+        Dim first As DateTime = FirstDateDateTimePicker.Value.Date + FirstTimeDateTimePicker.Value.TimeOfDay
+        Dim last As DateTime = LastDateDateTimePicker.Value.Date + LastTimeDateTimePicker.Value.TimeOfDay
+        Dim items As SoundLevelDataset() = (From item In SoundDataForm.GetSelectedSoundDataListItem()
+                                            Where item.Value.DateTime >= first AndAlso item.Value.DateTime <= last
+                                            Order By item.Value.DateTime Select item.Value).ToArray()
+        Return If(items.Length = 0, Nothing, items)
+    End Function
+
+    ''' <summary>
     ''' Energy average: each level is weighted by the seconds until the next reading, and the last
     ''' reading only closes the final interval. For example, 60 dB for 10 s then 70 dB for 10 s
     ''' gives (10^6·10 + 10^7·10)/20 = 5.5e6, and 10·log10 of that is 67.4 dB.

@@ -94,6 +94,14 @@ Partial Public Class NoiseDataListForm
     Return x.Value.PlayInfo.EndTime.CompareTo(y.Value.PlayInfo.EndTime)
   End Function
 
+  Private Shared Function StartReasonComparison(ByVal x As KeyValuePair(Of Integer, NoiseDoseDataset), ByVal y As KeyValuePair(Of Integer, NoiseDoseDataset)) As Integer
+    Return x.Value.PlayInfo.StartReason.CompareTo(y.Value.PlayInfo.StartReason)
+  End Function
+
+  Private Shared Function StopReasonComparison(ByVal x As KeyValuePair(Of Integer, NoiseDoseDataset), ByVal y As KeyValuePair(Of Integer, NoiseDoseDataset)) As Integer
+    Return x.Value.PlayInfo.StopReason.CompareTo(y.Value.PlayInfo.StopReason)
+  End Function
+
   Private NoiseListHelper As DatasetListViewHelper(Of KeyValuePair(Of Integer, NoiseDoseDataset))
 
 
@@ -412,7 +420,7 @@ Partial Public Class NoiseDataListForm
       Dim stream As System.IO.FileStream = Nothing
       Dim writer As System.IO.BinaryWriter = Nothing
       Try
-        stream = New System.IO.FileStream(output, IO.FileMode.Create)
+        stream = New System.IO.FileStream(output, System.IO.FileMode.Create)
         writer = New System.IO.BinaryWriter(stream)
 
         ' The file holds a header carrying the dataset count, then the meter configuration, then

@@ -3,7 +3,7 @@ Imports System.Text
 Imports Selverix
 Imports Selverix.Devices.SoundMeasurement
 Imports Selverix.Utilities
-Imports Ixbetra.Controls
+Imports Mithras.Controls
 
 Public Class SoundDataListForm
     Private Class SoundDataListItemSorter

@@ -16,7 +16,7 @@ Public Class NoiseDatasetsReader
             ' The configuration block is read immediately after the header. It therefore precedes
             ' the dataset records that ReadOne reads.
             If (IdentifyHeader(NoiseDoseDataset.FileHeader, 100, 61, Text.OpenNoiseDatasetsFile, BinaryReader, CInt(FileLen(FileName)))) Then
-                DirectCast(Datasets, NoiseDoseList).MeterConfig = Configuration.Read(BinaryReader)
+                DirectCast(Datasets, NoiseDoseList).MeterConfig = Meter.Configuration.Read(BinaryReader)
                 Return True
             End If
         Catch ex As Exception

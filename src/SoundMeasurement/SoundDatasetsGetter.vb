@@ -60,12 +60,12 @@ Namespace SoundMeasurement
       reader.Dispose()
       ' Nothing means the read failed or was cancelled, so the folder setting stays unchanged.
       If Not (datasets Is Nothing) Then
-        My.Settings.SoundDataSaveFolder = IO.Path.GetDirectoryName(fileName)
+        My.Settings.SoundDataSaveFolder = System.IO.Path.GetDirectoryName(fileName)
         ' GetDirectoryName gives Nothing or empty for a root path, so the root is stored instead.
         If String.IsNullOrEmpty(My.Settings.SoundDataSaveFolder) Then
-          My.Settings.SoundDataSaveFolder = IO.Path.GetPathRoot(fileName)
+          My.Settings.SoundDataSaveFolder = System.IO.Path.GetPathRoot(fileName)
         End If
-        SoundDatasetsGot(IO.Path.GetFileName(fileName), datasets)
+        SoundDatasetsGot(System.IO.Path.GetFileName(fileName), datasets)
         Return True
       Else
         Return False

@@ -1,0 +1,63 @@
+Namespace Global.Selverix.Utilities
+    ''' <summary>
+    ''' Compares two list entries by SortColumn, always ascending.
+    ''' </summary>
+    Public MustInherit Class ListViewItemSorter(Of T)
+        Implements IComparer(Of T)
+
+        Public Property SortColumn As Integer
+
+        Public Function Compare(x As T, y As T) As Integer Implements IComparer(Of T).Compare
+            Return Me.CompareTwoObjects(x, y)
+        End Function
+
+        Protected MustOverride Function CompareTwoObjects(x As T, y As T) As Integer
+    End Class
+
+    ''' <summary>
+    ''' Builds the columns of a virtual list view from the names and the saved widths, display
+    ''' order and visibility (string collections of the settings, one entry per name).
+    ''' </summary>
+    Public Class DatasetListViewHelper(Of T)
+        Private ReadOnly ListView As ListView
+        Private ReadOnly Names() As String
+        Private ReadOnly Widths, DisplayOrder, Visible As System.Collections.Specialized.StringCollection
+
+        Public Sub New(listView As ListView, names() As String, widths As System.Collections.Specialized.StringCollection,
+                       displayOrder As System.Collections.Specialized.StringCollection, visible As System.Collections.Specialized.StringCollection)
+            Me.ListView = listView
+            Me.Names = names
+            Me.Widths = widths
+            Me.DisplayOrder = displayOrder
+            Me.Visible = visible
+        End Sub
+
+        ''' <summary>
+        ''' Columns are added in the names' order, so Columns(0) holds the item text and each
+        ''' column's Tag is its index in the names. A hidden column gets width 0.
+        ''' </summary>
+        Public Sub MakeListColumns(sortColumn As Integer, sortOrder As SortOrder)
+            Me.ListView.BeginUpdate()
+            Me.ListView.Columns.Clear()
+            For i As Integer = 0 To Me.Names.Length - 1
+                Me.ListView.Columns.Add(New ColumnHeader With {.Tag = i, .Width = If(CBool(Me.Visible(i)), CInt(Me.Widths(i)), 0)})
+            Next
+            ' Placing the columns by increasing display position leaves the earlier ones in place.
+            For position As Integer = 0 To Me.Names.Length - 1
+                Me.ListView.Columns(Me.DisplayOrder.IndexOf(position.ToString)).DisplayIndex = position
+            Next
+            Me.MakeListColumnNames(sortColumn, sortOrder)
+            Me.ListView.EndUpdate()
+        End Sub
+
+        ''' <summary>
+        ''' The sort column's header gets ▲ for ascending or ▼ for descending.
+        ''' </summary>
+        Public Sub MakeListColumnNames(sortColumn As Integer, sortOrder As SortOrder)
+            For Each column As ColumnHeader In Me.ListView.Columns
+                column.Text = Me.Names(CInt(column.Tag))
+                If CInt(column.Tag) = sortColumn Then column.Text &= If(sortOrder = SortOrder.Descending, " ▼", " ▲")
+            Next
+        End Sub
+    End Class
+End Namespace
