@@ -76,15 +76,6 @@ Partial Public Class OptionsForm
         End Get
     End Property
 
-    ''' <summary>
-    ''' Any state other than Normal locks the whole dialog and shows the wait cursor.
-    ''' </summary>
-    Private Enum MyStatus
-        Normal
-        DownloadMeterSetup
-        UpdateMeterSetup
-    End Enum
-
     Private Property Status() As MyStatus
         Get
             Return Me._Status
@@ -247,6 +238,11 @@ Partial Public Class OptionsForm
         'Meter
         If Me.IsOnline Then
             Me.UpdateMeterSetup()
+        ElseIf Me.IsExitingApp Then
+            ' Offline nothing is sent, so OK closes here.
+            Me.Close()
+        Else
+            Me.ApplyButton.Enabled = Me.IsChanged
         End If
     End Sub
 #End Region

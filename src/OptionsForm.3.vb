@@ -1,5 +1,5 @@
-Imports Ixbetra.UIThreadHelper
-Imports Ixbetra.Controls
+Imports Mithras.UIThreadHelper
+Imports Mithras.Controls
 
 Partial Public Class OptionsForm
     Inherits System.Windows.Forms.Form
@@ -91,6 +91,9 @@ Partial Public Class OptionsForm
     ''' offline or past the last step, it sets Status back to Normal and returns -1.
     ''' </summary>
     Private Function DownloadMeterSetup(ByVal [step] As MeterSetup) As MeterSetup
+        ' Set before the request goes out: the response handler checks it on the reader thread,
+        ' possibly before this returns.
+        MeterSetupStep = [step]
         If IsOnline Then
             Select Case [step]
                 Case MeterSetup.FirstStep
@@ -146,6 +149,7 @@ Partial Public Class OptionsForm
     ''' </summary>
     Private Function UpdateMeterSetup(ByVal [step] As MeterSetup) As MeterSetup
         Dim meterNow As System.DateTime
+        MeterSetupStep = [step]
         Select Case [step]
             Case MeterSetup.FirstStep
                 If IsAlarmChanged() Then
@@ -197,7 +201,7 @@ Partial Public Class OptionsForm
                     DialogResult = Windows.Forms.DialogResult.OK
                     Close()
                 Else
-                    Status = MyStatus.Normal
+                    EndUpdate()
                 End If
                 Return CType(-1, MeterSetup)
         End Select
@@ -225,6 +229,7 @@ Partial Public Class OptionsForm
             ' The response may be raised off the UI thread, so the controls are set and the next
             ' step is started through UIThread.
             UIThread(Me, Sub()
+                             OldAlarm = e.Response.Data
                              SplAlarmNumericUpDown.Value = CDec(e.Response.Data.SPL.Value)
                              PeakAlarmNumericUpDown.Value = CDec(e.Response.Data.Peak.Value)
 
@@ -238,7 +243,7 @@ Partial Public Class OptionsForm
             RemoveHandler Protocol.ResponseSetAlarmSetting, AddressOf Protocol_ResponseSetAlarm
 
             UIThread(Me, Sub()
-                             UpdateMeterNext()
+                             ApplySoundLevelAlarm()
                          End Sub)
         End If
     End Sub
@@ -288,12 +293,14 @@ Partial Public Class OptionsForm
 
             UIThread(Me, Sub()
                              Dim ofsset As Selverix.Devices.Communication.Responses.OffsetPack = e.Response.Data
+                             NowOffset = New Double(2, 2) {}
 
                              For range As Integer = 0 To 2
                                  For fw As Integer = 0 To 2
                                      NowOffset(range, fw) = ofsset.Offset(range, fw)
                                  Next
                              Next
+                             OldOffset = CType(NowOffset.Clone(), Double(,))
 
 
                              SetOffset(OffsetRangeComboBox.SelectedIndex, OffsetFrequencyWeightComboBox.SelectedIndex)
@@ -308,7 +315,7 @@ Partial Public Class OptionsForm
             RemoveHandler Protocol.ResponseSetOffsetSettings, AddressOf Protocol_ResponseSetOffset
 
             UIThread(Me, Sub()
-                             UpdateMeterNext()
+                             ApplyOffset()
                          End Sub)
         End If
     End Sub
@@ -382,14 +389,15 @@ Partial Public Class OptionsForm
     End Sub
 
     Private Sub SetMeterDateTime(ByVal dateTime As System.DateTime)
-        MeterDateDateTimePicker.Value = dateTime
-        ' Both pickers get the same value, and each shows only its own date or time part.
-        MeterTimeDateTimePicker.Value = dateTime
+        ' Both pickers get the same value, and each shows only its own date or time part. A picker
+        ' the user changed keeps the user's value until it is sent.
+        If Not IsMeterDateChanged Then MeterDateDateTimePicker.Value = dateTime
+        If Not IsMeterTimeChanged Then MeterTimeDateTimePicker.Value = dateTime
     End Sub
 
     ''' <summary>
     ''' This handler is never removed. It also receives the replies to the timer's polling, so the
-    ''' pickers show the meter clock on every response. The download is advanced only when it is at
+    ''' pickers the user has not changed show the meter clock on every response. The download is advanced only when it is at
     ''' the DateTime step.
     ''' </summary>
     Private Sub Protocol_ResponseGetDateTime(ByVal sender As Object, ByVal e As Selverix.Communication.Responses.ResponseEventArgs)
@@ -403,7 +411,7 @@ Partial Public Class OptionsForm
     Private Sub Protocol_ResponseSetDateTime(ByVal sender As Object, ByVal e As Selverix.Communication.Responses.ResponseEventArgs)
         If Status = MyStatus.UpdateMeterSetup AndAlso MeterSetupStep = MeterSetup.DateTime Then
             RemoveHandler Protocol.ResponseSetDateTime, AddressOf Protocol_ResponseSetDateTime
-            UIThread(Me, Sub() UpdateMeterNext())
+            UIThread(Me, Sub() ApplyDateTime())
         End If
     End Sub
 
@@ -542,6 +550,7 @@ Partial Public Class OptionsForm
             RemoveHandler Protocol.ResponseGetMeterConfig, AddressOf Protocol_ResponseGetMeterConfiguration
 
             UIThread(Me, Sub()
+                             OldMeterConfiguration = e.Response.Data
                              SetMeterConfiguration(e.Response.Data)
 
                              DownloadMeterNext()
@@ -554,7 +563,7 @@ Partial Public Class OptionsForm
             RemoveHandler Protocol.ResponseSetMeterConfig, AddressOf Protocol_ResponseSetMeterConfiguration
 
             UIThread(Me, Sub()
-                             UpdateMeterNext()
+                             ApplyMeterConfiguration()
                          End Sub)
         End If
     End Sub

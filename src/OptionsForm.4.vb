@@ -1,10 +1,11 @@
 Imports System.IO
-Imports Ixbetra.UIThreadHelper
+Imports Mithras.UIThreadHelper
 Imports Selverix.Communication
 Imports Selverix.Devices.Meter
 Imports Selverix.Devices.NoiseMeasurement
 Imports Selverix.Devices.SoundMeasurement
 Imports Selverix.IO
+Imports Configuration = Selverix.Devices.NoiseMeasurement.Configuration
 
 Partial Public Class OptionsForm
 	Inherits Form
@@ -107,6 +108,9 @@ Partial Public Class OptionsForm
 							 ' the array carried by the event. The elements themselves are not
 							 ' deep-copied.
 							 NoiseDoseConfiguration = noiseConfig.Clone
+							 OldNoiseDoseConfiguration = Array.ConvertAll(noiseConfig, Function(config) CType(config.Clone(), Configuration))
+							 If DoseRuleComboBox.SelectedIndex < 0 Then DoseRuleComboBox.SelectedIndex = 0
+							 SetNoiseDoseConfiguration(NoiseDoseConfiguration(DoseRuleComboBox.SelectedIndex))
 							 ' 沒有安靜時間, 不必從 0 開始
 
 							 SetMeterSetup(MeterSetup.DoseSetup + 1)
@@ -121,7 +125,7 @@ Partial Public Class OptionsForm
 			' step after DoseSetup, whatever the response carries.
 			RemoveHandler Protocol.ResponseSetNoiseConfig, AddressOf Protocol_ResponseSetNoiseConfiguration
 			UIThread(Me, Sub()
-							 SetMeterSetup(MeterSetup.DoseSetup + 1)
+							 ApplyDoseSetup()
 						 End Sub)
 		End If
 	End Sub
@@ -349,10 +353,10 @@ Partial Public Class OptionsForm
 
 		' The file is opened before anything is backed up. An open failure returns with the
 		' settings untouched.
-		Dim fileStream As FileStream = Nothing, binaryReader As BinaryReader = Nothing
+		Dim fileStream As FileStream = Nothing, binaryReader As System.IO.BinaryReader = Nothing
 		Try
 			fileStream = New FileStream(fileName, FileMode.Open, FileAccess.Read, FileShare.Read)
-			binaryReader = New BinaryReader(fileStream)
+			binaryReader = New System.IO.BinaryReader(fileStream)
 		Catch ex As Exception
 			If fileStream IsNot Nothing Then
 				fileStream.Dispose()

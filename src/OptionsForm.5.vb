@@ -24,13 +24,24 @@ Partial Public Class OptionsForm
         [DoseSetup]
     End Enum
 
+    ''' <summary>
+    ''' Sound data received from the meter; nothing here keeps it once the link is down.
+    ''' </summary>
+    Private ReadOnly CobraSoundLevelMeterDataReceiver As New List(Of Selverix.Devices.SoundMeasurement.SoundLevelDataset)
+
 #End Region
 
 #Region "   Controls"
 
 #End Region
 
-    Private Sub OptionsForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OptionsForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Mono reads the resource TreeNodes without their Name, which the lookups below use.
+        With OptionsTreeView.Nodes
+            .Item(0).Name = "GeneralNode" : .Item(0).Nodes(0).Name = "SoundLevelNode"
+            .Item(1).Name = "MeterNode" : .Item(1).Nodes(0).Name = "MeterGeneralNode"
+            .Item(1).Nodes(1).Name = "DoseSetupNode" : .Item(1).Nodes(2).Name = "ManufactureNode"
+        End With
         If My.Settings.ManufactureMode = False Then
             ' Removed before the first node is selected, so the manufacture panel cannot be
             ' reached from the tree outside manufacture mode.
@@ -55,6 +66,19 @@ Partial Public Class OptionsForm
             .DataSource = DoseExchangeRateItem
         End With
 
+        ' Edit rights per rule, in DoseRuleComboBox order: the six standards fix their weighting,
+        ' exchange rate and levels; the User rule leaves everything to the user.
+        Dim standardRule As New Selverix.Devices.NoiseMeasurement.ConfigEditState With {.Range = True, .FrequencyWeightPeak = True, .SPLMin = True, .SPLMax = True, .PeakMax = True, .Dose = True, .Ln = True, .LEQ = True, .SEL = True, .LEP = True, .TWA = True, .LAVG = True}
+        Dim userRule As Selverix.Devices.NoiseMeasurement.ConfigEditState = standardRule
+        With userRule
+            .FrequencyWeightSPL = True
+            .TimeWeight = True
+            .ExchangeRate = True
+            .ThresholdLevel = True
+            .CriterionLevel = True
+        End With
+        NoiseDoseConfigEditState = {standardRule, standardRule, standardRule, standardRule, standardRule, standardRule, userRule}
+
         ' Only the Hours, Minutes and Seconds components are carried over, so the picker shows a
         ' time of day; any whole days in the interval are dropped.
         PcAutoRecordSoundIntervalDateTimePicker.Value = New DateTime(Now.Year, Now.Month, Now.Day, My.Settings.AutoStoreInterval.Hours, My.Settings.AutoStoreInterval.Minutes, My.Settings.AutoStoreInterval.Seconds)
@@ -63,7 +87,7 @@ Partial Public Class OptionsForm
         RealTimeSoundGraphYScaleMinNumericUpDown.Value = CType(My.Settings.RealtimeSoundGraphYScaleMin, Decimal)
         RealTimeSoundGraphYScaleMaxNumericUpDown.Value = CType(My.Settings.RealtimeSoundGraphYScaleMax, Decimal)
 
-        RecordedSoundGraphColorPictureBox.BackColor = My.Settings.RealtimeSoundGraphColor
+        RecordedSoundGraphColorPictureBox.BackColor = My.Settings.RecordedSoundGraphColor
         RecordedSoundGraphYScaleAutoCheckBox.Checked = My.Settings.RecordedSoundGraphYScaleAuto
         RecordedSoundGraphYScaleMinNumericUpDown.Value = CType(My.Settings.RecordedSoundGraphYScaleMin, Decimal)
         RecordedSoundGraphYScaleMaxNumericUpDown.Value = CType(My.Settings.RecordedSoundGraphYScaleMax, Decimal)
@@ -85,7 +109,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub OptionsForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub OptionsForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         DateTimeTimer.Stop()
         RemoveHandlerFromProtocol()
     End Sub
@@ -174,6 +198,41 @@ Partial Public Class OptionsForm
         DownloadMeterSetup()
     End Sub
 
+    ''' <summary>
+    ''' Moves the running download or update on to the given step.
+    ''' </summary>
+    Private Sub SetMeterSetup(ByVal [step] As MeterSetup)
+        Select Case Status
+            Case MyStatus.DownloadMeterSetup
+                MeterSetupStep = DownloadMeterSetup([step])
+            Case MyStatus.UpdateMeterSetup
+                MeterSetupStep = UpdateMeterSetup([step])
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' A reconnected meter may hold other settings, or none were read yet: read them all again.
+    ''' </summary>
+    Private Sub SetOnlineUi()
+        RefreshMeterSetup()
+    End Sub
+
+    ''' <summary>
+    ''' A download or update can't go on; Normal unlocks the dialog and, being offline, disables
+    ''' the meter panels.
+    ''' </summary>
+    Private Sub SetOfflineUi()
+        Status = MyStatus.Normal
+    End Sub
+
+    Private Sub GetDeviceDateTime()
+        Protocol.SendRequest(New Selverix.Devices.Communication.Requests.Request(RequestCommand.GetDatetime))
+    End Sub
+
+    ''' <summary>
+    ''' Initialize, the state until Load, is not Normal, so no handler writes meter values while the
+    ''' form is built. Any state other than Normal locks the whole dialog and shows the wait cursor.
+    ''' </summary>
     Private Enum MyStatus
         Initialize = 0
         Normal

@@ -1,0 +1,221 @@
+Imports System.Diagnostics
+Imports System.Reflection
+Imports Program = Selverix.Devices.My
+Imports Selverix.Devices.Communication
+
+''' <summary>
+''' The Options dialog against the meter stand-in on a socat pty pair of its own. Needs the stand-in
+''' built and the pty shim in LD_PRELOAD: eval "$(bash stubs/start-meter.sh build)".
+''' </summary>
+Public Class OptionsFormTests
+    Implements IDisposable
+
+    Private ReadOnly Line, MeterStandIn As Process
+    Private ReadOnly Link As String = "/tmp/selverix-options-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    Private ReadOnly Meter As New Selverix.Devices.Meter
+    Private ReadOnly Forms As New List(Of OptionsForm)
+    ''' <summary>The set requests the meter answered, in order.</summary>
+    Private ReadOnly Sent As New List(Of String)
+
+    Public Sub New()
+        Dim root As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Do Until Directory.Exists(Path.Combine(root.FullName, "stubs"))
+            root = root.Parent
+        Loop
+        Line = Process.Start("socat", String.Format("pty,raw,echo=0,link={0}-pc pty,raw,echo=0,link={0}-meter", Link))
+        Assert.True(Pump(Function() File.Exists(Link & "-pc") AndAlso File.Exists(Link & "-meter")))
+        MeterStandIn = Process.Start(New ProcessStartInfo("mono", String.Format("{0}/stubs/MeterStandIn/bin/Debug/net48/MeterStandIn.exe {1}-meter", root.FullName, Link)) With {.UseShellExecute = False})
+        Dim record As EventHandler(Of Selverix.Communication.Responses.ResponseEventArgs) = Sub(sender, e) Sent.Add(CType(e.Response.Command, RequestCommand).ToString())
+        With Meter.Protocol
+            AddHandler .ResponseSetAlarmSetting, record
+            AddHandler .ResponseSetOffsetSettings, record
+            AddHandler .ResponseSetDateTime, record
+            AddHandler .ResponseSetMeterConfig, record
+            AddHandler .ResponseSetNoiseConfig, record
+        End With
+        Program.Settings.ManufactureMode = False
+        Program.Settings.SynchronizeMeterWithPcTime = False
+    End Sub
+
+    Private Shared Function Pump(condition As Func(Of Boolean)) As Boolean
+        Dim until As Date = Date.Now.AddSeconds(15)
+        Do Until condition() OrElse Date.Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Return condition()
+    End Function
+
+    Private Sub Connect()
+        Dim connecter As New Selverix.Communication.Connecter(Meter.Protocol, Link & "-pc")
+        connecter.Start()
+        Assert.True(Pump(Function() Not connecter.Enabled))
+        Assert.True(Meter.IsOnline)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the dialog as the main window does (without ShowDialog) and waits for its download.
+    ''' </summary>
+    Private Function Open() As OptionsForm
+        Dim form As New OptionsForm
+        Forms.Add(form)
+        form.Initialize(Meter)
+        form.Show()
+        Assert.True(Pump(Function() form.OkButton.Enabled))
+        Return form
+    End Function
+
+    Private Function Apply(form As OptionsForm) As OptionsForm
+        Assert.True(form.ApplyButton.Enabled)
+        form.ApplyButton.PerformClick()
+        Assert.True(Pump(Function() form.OkButton.Enabled))
+        Assert.False(form.ApplyButton.Enabled)
+        Return Open()
+    End Function
+
+    ''' <summary>
+    ''' Runs action while a timer answers every modal window: the first file dialog gets fileName
+    ''' typed in and its Open/Save button clicked, anything else is closed. Returns the message box texts
+    ''' (other windows: type and title).
+    ''' </summary>
+    Private Shared Function Answering(action As Action, fileName As String) As List(Of String)
+        Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim messages As New List(Of String), clicked As Boolean
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick,
+                Sub()
+                    For Each dialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible).ToList()
+                        Dim owner As FieldInfo = dialog.GetType().GetField("owner", flags)
+                        Dim fileDialog As FileDialog = If(owner Is Nothing, Nothing, TryCast(owner.GetValue(dialog), FileDialog))
+                        Dim message As FieldInfo = dialog.GetType().GetField("msgbox_text", flags)
+                        If fileDialog Is Nothing OrElse clicked Then
+                            messages.Add(If(message Is Nothing, dialog.GetType().Name & ": " & dialog.Text, CStr(message.GetValue(dialog))))
+                            dialog.Close()
+                        Else
+                            clicked = True
+                            CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(fileDialog), ComboBox).Text = fileName
+                            ' Posted, so a message box the click opens is answered by a later tick.
+                            dialog.BeginInvoke(New Action(AddressOf CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(fileDialog), System.Windows.Forms.Button).PerformClick))
+                        End If
+                    Next
+                End Sub
+            timer.Start()
+            action()
+        End Using
+        Return messages
+    End Function
+
+    <Fact>
+    Public Sub Open_ShowsTheMetersSettingsAndSwitchesPanels()
+        Connect()
+        Dim form As OptionsForm = Open()
+        Assert.Equal({85D, 135D}, {form.SplAlarmNumericUpDown.Value, form.PeakAlarmNumericUpDown.Value})
+        Assert.Equal("SLM20240001", form.MeterSerialTextBox.Text)
+        Assert.True(form.AutoPlayEveryDayRadioButton.Checked)
+        ' The first rule (OSHA): its criterion and exchange rate, and the fields a standard fixes.
+        Assert.Equal(0, form.DoseRuleComboBox.SelectedIndex)
+        Assert.Equal(90D, form.DoseCriterionNumericUpDown.Value)
+        Assert.Equal(5, form.DoseExchangeRateComboBox.SelectedValue)
+        Assert.False(form.DoseCriterionNumericUpDown.Enabled)
+        form.DoseRuleComboBox.SelectedIndex = 6
+        Assert.True(form.DoseCriterionNumericUpDown.Enabled)
+        Assert.Equal(85D, form.DoseCriterionNumericUpDown.Value)
+        Assert.Equal(Date.Today, form.MeterDateDateTimePicker.Value.Date)
+        Assert.False(form.ApplyButton.Enabled)
+
+        Dim meterNode As TreeNode = form.OptionsTreeView.Nodes("MeterNode")
+        Assert.Null(meterNode.Nodes("ManufactureNode"))
+        form.OptionsTreeView.SelectedNode = meterNode.Nodes("DoseSetupNode")
+        Assert.Equal(0, form.OptionsPanel.Controls.GetChildIndex(form.DoseSetupPanel))
+        form.OptionsTreeView.SelectedNode = meterNode
+        Assert.Equal(0, form.OptionsPanel.Controls.GetChildIndex(form.MeterGeneralPanel))
+
+        Program.Settings.ManufactureMode = True
+        Assert.NotNull(Open().OptionsTreeView.Nodes("MeterNode").Nodes("ManufactureNode"))
+    End Sub
+
+    <Fact>
+    Public Sub Ok_SavesThePcSettingsAndCloses()
+        Connect()
+        Dim form As OptionsForm = Open()
+        form.PcAutoRecordSoundIntervalDateTimePicker.Value = Date.Today.AddSeconds(7)
+        form.RecordedSoundGraphYScaleMaxNumericUpDown.Value = 111.5D
+        form.OkButton.PerformClick()
+        Assert.True(Pump(Function() form.IsDisposed))
+        Assert.Equal(TimeSpan.FromSeconds(7), Program.Settings.AutoStoreInterval)
+        Assert.Equal(111.5, Program.Settings.RecordedSoundGraphYScaleMax)
+        Assert.Empty(Sent)
+    End Sub
+
+    <Fact>
+    Public Sub Apply_SendsOnlyTheChangedGroupsAndTheMeterKeepsThem()
+        Connect()
+        Dim form As OptionsForm = Open()
+        form.SplAlarmNumericUpDown.Value = 92.5D
+        form.DoseRuleComboBox.SelectedIndex = 6
+        form.DoseCriterionNumericUpDown.Value = 87D
+        form = Apply(form)
+        Assert.Equal({"SetAlarmSetting", "SetNoiseConfig"}, Sent)
+        form.DoseRuleComboBox.SelectedIndex = 6
+        Assert.Equal({92.5D, 87D}, {form.SplAlarmNumericUpDown.Value, form.DoseCriterionNumericUpDown.Value})
+
+        Sent.Clear()
+        form.OffsetFrequencyWeightComboBox.SelectedIndex = 1
+        form.OffsetRangeComboBox.SelectedIndex = 0
+        form.OffsetNumericUpDown.Value = 1.5D
+        form.MeterAutoLoggingCheckBox.Checked = True
+        ' As the user: through the picker's own Value, not the program's.
+        CType(form.MeterDateDateTimePicker, DateTimePicker).Value = Date.Today.AddDays(10)
+        form = Apply(form)
+        Assert.Equal({"SetOffsetSettings", "SetDateTime", "SetMeterConfig"}, Sent)
+        form.OffsetFrequencyWeightComboBox.SelectedIndex = 1
+        form.OffsetRangeComboBox.SelectedIndex = 2
+        Assert.Equal(1.5D, form.OffsetNumericUpDown.Value)
+        Assert.True(form.MeterAutoLoggingCheckBox.Checked)
+        Assert.Equal(Date.Today.AddDays(10), form.MeterDateDateTimePicker.Value.Date)
+    End Sub
+
+    <Fact>
+    Public Sub DoseRules_ExportAndImportBack_OtherFileRefused()
+        Connect()
+        Dim form As OptionsForm = Open()
+        form.DoseRuleComboBox.SelectedIndex = 6
+        form.DoseCriterionNumericUpDown.Value = 87D
+        Dim rules As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".dose")
+        Assert.Empty(Answering(Sub() form.DoseSetupExportButton.PerformClick(), rules))
+        form.DoseCriterionNumericUpDown.Value = 88D
+        Assert.Empty(Answering(Sub() form.DoseSetupImportButton.PerformClick(), rules))
+        Assert.Equal(87D, form.DoseCriterionNumericUpDown.Value)
+
+        Dim other As String = Path.GetTempFileName()
+        File.WriteAllText(other, "not dose rules")
+        Assert.Equal({Selverix.Text.UnknownFileFormat}, Answering(Sub() form.DoseSetupImportButton.PerformClick(), other))
+        Assert.Equal(87D, form.DoseCriterionNumericUpDown.Value)
+        Assert.True(form.ApplyButton.Enabled)
+        File.Delete(rules)
+        File.Delete(other)
+    End Sub
+
+    <Fact>
+    Public Sub Offline_MeterPanelsDisabledAndPcSettingsApplied()
+        Dim form As OptionsForm = Open()
+        Assert.False(form.MeterGeneralPanel.Enabled)
+        Assert.False(form.DoseSetupPanel.Enabled)
+        form.RealTimeSoundGraphYScaleMinNumericUpDown.Value = 12.5D
+        form.ApplyButton.PerformClick()
+        Assert.Equal(12.5, Program.Settings.RealtimeSoundGraphYScaleMin)
+        Assert.False(form.ApplyButton.Enabled)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Forms.ForEach(Sub(f) f.Dispose())
+        Meter.Dispose()
+        ' The settings the tests changed go back to the saved ones.
+        Program.Settings.Reload()
+        For Each p As Process In {MeterStandIn, Line}
+            If p IsNot Nothing AndAlso Not p.HasExited Then p.Kill()
+        Next
+        File.Delete(Link & "-pc")
+        File.Delete(Link & "-meter")
+    End Sub
+End Class
