@@ -13,6 +13,13 @@ Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
 #Region "Status"
+    Private Enum MyStatus
+        Normal
+        Connecting
+        DownloadingSoundData
+        DownloadingNoiseData
+    End Enum
+
     ''' <summary>
     ''' Connecting wins over both downloads, and the sound download wins over the noise download.
     ''' Any other state counts as Normal.
@@ -440,13 +447,17 @@ Partial Public Class MainForm
 
     Private Sub Protocol_Online(ByVal sender As Object, ByVal e As System.EventArgs)
         Mithras.UIThreadHelper.ControlHelper.UIThread(Me, Sub()
-
+                                                              Me.ShowStatusBAR_PortStatus()
+                                                              Me.CheckToolsBAR_ALL()
+                                                              Me.QueryMeterDataTimer.Start()
                                                           End Sub)
     End Sub
 
     Private Sub Protocol_Offline(ByVal sender As Object, ByVal e As System.EventArgs)
         Mithras.UIThreadHelper.ControlHelper.UIThread(Me, Sub()
-
+                                                              Me.QueryMeterDataTimer.Stop()
+                                                              Me.ShowStatusBAR_PortStatus()
+                                                              Me.CheckToolsBAR_ALL()
                                                           End Sub)
     End Sub
 
@@ -462,7 +473,8 @@ Partial Public Class MainForm
 #Region "RealTime SoundMeasurement Data"
     Private Sub Protocol_ResponseNowSoundData(ByVal sender As Object, ByVal e As Selverix.Communication.Responses.ResponseEventArgs)
         Mithras.UIThreadHelper.ControlHelper.UIThread(Me, Sub()
-
+                                                              ' The dataset carries the meter's clock.
+                                                              Me.ShowMeterDateTime(CType(e.Response, Selverix.Devices.Communication.Responses.NowSoundDatasetResponse).NowSoundDataset.DateTime)
                                                           End Sub)
     End Sub
 #End Region ' RealTime SoundMeasurement Data
@@ -470,9 +482,15 @@ Partial Public Class MainForm
 #End Region ' Receive Realtime Meter Data
 
 #Region "DeviceInformation Changed"
+    ''' <summary>
+    ''' Meter.Information has already taken the answer: its counts go to the status bar, and the
+    ''' toolbar follows them.
+    ''' </summary>
     Private Sub Protocol_ResponseDeviceInformation(ByVal sender As Object, ByVal e As Selverix.Communication.Responses.ResponseEventArgs)
         Mithras.UIThreadHelper.ControlHelper.UIThread(Me, Sub()
-
+                                                              Me.ShowStatusBAR_SlmRecordCount()
+                                                              Me.ShowStatusBAR_NdmRecordCount()
+                                                              Me.CheckToolsBAR_ALL()
                                                           End Sub)
     End Sub
 #End Region ' DeviceInformation Changed
@@ -585,6 +603,71 @@ Partial Public Class MainForm
 
 #End Region ' MainForm -----------------------------------------------------------------------------------------------
 
+#Region "Connect"
+    Private Sub ConnectToolStripButton_Click(sender As Object, e As EventArgs) Handles ConnectToolStripButton.Click, _
+                                                                                      ConnectToolStripMenuItem.Click, _
+                                                                                      Connect2ToolStripMenuItem.Click
+        Me.ConnectDevice(My.Settings.PortName)
+    End Sub
+
+    ''' <summary>
+    ''' Starts looking for the meter on portName, then on the ports the system lists; Protocol_Online
+    ''' follows when it answers. The port monitor runs from the first call on.
+    ''' </summary>
+    Private Sub ConnectDevice(ByVal portName As String)
+        Me.Connecter = New Selverix.Communication.Connecter(Me.Meter.Protocol, portName)
+        AddHandler Me.Connecter.Finished, AddressOf Me.Connecter_Finished
+        Me.Connecter.Start()
+        Me.CheckToolsBAR_ALL()
+        Me.MonitoredPorts = GetPortNames()
+        Me.MonitorPortTimer.Start()
+    End Sub
+
+    Private Sub Connecter_Finished(ByVal sender As Object, ByVal e As System.EventArgs)
+        RemoveHandler DirectCast(sender, Selverix.Communication.Connecter).Finished, AddressOf Me.Connecter_Finished
+        Mithras.UIThreadHelper.ControlHelper.UIThread(Me, Sub()
+                                                              Me.ShowStatusBAR_PortStatus()
+                                                              Me.CheckToolsBAR_ALL()
+                                                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Ends a running search, unheard, and closes the line.
+    ''' </summary>
+    Private Sub Disconnect()
+        If Me.Connecter IsNot Nothing Then
+            RemoveHandler Me.Connecter.Finished, AddressOf Me.Connecter_Finished
+            Me.Connecter.Stop()
+        End If
+        Me.Meter.Protocol.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The ports present now. The system's list never holds a port given by path (a pseudo-terminal
+    ''' under Mono), so the PortName setting counts too while its file exists.
+    ''' </summary>
+    Private Shared Function GetPortNames() As String()
+        Dim MyPorts As New List(Of String)(System.IO.Ports.SerialPort.GetPortNames())
+        If System.IO.File.Exists(My.Settings.PortName) Then MyPorts.Add(My.Settings.PortName)
+        Return MyPorts.ToArray()
+    End Function
+
+    ''' <summary>
+    ''' When the meter's port goes away the line is closed (offline); when a port comes while
+    ''' offline, the meter is looked for again.
+    ''' </summary>
+    Private Sub MonitorPortTimer_Tick(sender As Object, e As EventArgs) Handles MonitorPortTimer.Tick
+        Dim MyPorts() As String = GetPortNames()
+        Dim MyNewPorts As IEnumerable(Of String) = MyPorts.Except(If(Me.MonitoredPorts, New String() {}))
+        Me.MonitoredPorts = MyPorts
+        If Me.IsOnline Then
+            If Not MyPorts.Contains(Me.Meter.Protocol.PortName) Then Me.Disconnect()
+        ElseIf (Me.IsReady = True) AndAlso MyNewPorts.Any() Then
+            Me.ConnectDevice(My.Settings.PortName)
+        End If
+    End Sub
+#End Region ' Connect
+
 #Region "Open"
     Private Sub OpenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OpenToolStripMenuItem.Click, _
                                                                               OpenToolStripButton.Click, _
@@ -605,7 +688,8 @@ Partial Public Class MainForm
 #End Region ' Print
 
 #Region "ExitToolStripMenuItem"
-    Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click
+    Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click, _
+                                                                                  Exit2ToolStripMenuItem.Click
         Me.Close()
     End Sub
 #End Region ' ExitToolStripMenuItem
@@ -744,6 +828,28 @@ Partial Public Class MainForm
 #End Region ' View NoiseMeasurement Data
 
 #Region "Graphic Mode ToggleButton"
+    ''' <summary>
+    ''' Shows the meter alone: no strips, no border, and the meter's key color see-through. The form
+    ''' moves by GraphicFormLocationOffset so that the meter stays at its place on screen.
+    ''' </summary>
+    Private Sub ShowForm_GraphicMode()
+        If Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None Then Exit Sub
+
+        Dim MyMeterLocation As Point = Me.MeterPictureBox.PointToScreen(Point.Empty)
+        Me.SuspendLayout()
+        Me.MenuStrip1.Visible = False
+        Me.ToolStrip1.Visible = False
+        Me.TopStatusStrip.Visible = False
+        Me.BottomStatusStrip.Visible = False
+        Me.TransparencyKey = TransparentCOLOR_METER
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.ResumeLayout()
+
+        Dim MyNewMeterLocation As Point = Me.MeterPictureBox.PointToScreen(Point.Empty)
+        Me.GraphicFormLocationOffset = New Point(MyMeterLocation.X - MyNewMeterLocation.X, MyMeterLocation.Y - MyNewMeterLocation.Y)
+        Me.Location = New Point(Me.Location.X + Me.GraphicFormLocationOffset.X, Me.Location.Y + Me.GraphicFormLocationOffset.Y)
+    End Sub
+
     Private Sub ShowForm_NormalMode()
         ' Only the borderless graphic layout is undone. In any other mode this returns at once.
         If Me.FormBorderStyle <> System.Windows.Forms.FormBorderStyle.None Then Exit Sub
@@ -786,6 +892,7 @@ Partial Public Class MainForm
 #Region "Options Form"
     Private Sub UserInformation2ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UserInformationToolStripMenuItem.Click, _
                                                                                                   UserInformation2ToolStripMenuItem.Click
+        NoiseDataListForm.GetUserInformation(Me)
     End Sub
 
     Private Sub ShowOptions(ByVal owner As Form)
@@ -848,6 +955,62 @@ Partial Public Class MainForm
         ' Refreshed so that Start is disabled and Stop is enabled while recording.
         Me.CheckToolsBAR_ALL()
     End Sub
+
+    Private Sub StopAutoRecord()
+        Me.RemoveHandlerFromAutoStore()
+        Me.AutoStore.Stop()
+        Me.CheckToolsBAR_ALL()
+    End Sub
+
+    Private Sub AddHandlerToAutoStore()
+        Me.RemoveHandlerFromAutoStore()
+        If Me.AutoStore IsNot Nothing Then
+            AddHandler Me.AutoStore.Failed, AddressOf Me.AutoStore_Failed
+        End If
+    End Sub
+
+    Private Sub RemoveHandlerFromAutoStore()
+        If Me.AutoStore IsNot Nothing Then
+            RemoveHandler Me.AutoStore.Failed, AddressOf Me.AutoStore_Failed
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The recording has stopped by itself on a failed write: the toolbar offers Start again, and
+    ''' the user is told why. Posted, so the protocol's thread does not wait for the message box.
+    ''' </summary>
+    Private Sub AutoStore_Failed(ByVal sender As Object, ByVal e As System.IO.ErrorEventArgs)
+        Me.BeginInvoke(New Action(Sub()
+                                      Me.StopAutoRecord()
+                                      MsgBox(Selverix.Text.GetWriteFileErrorMessage(Me.AutoStore.FileName, e.GetException()), MsgBoxStyle.Critical, Selverix.Text.SaveFile)
+                                  End Sub))
+    End Sub
+
+    Private Sub StartRecordingToolStripButton_Click(sender As Object, e As EventArgs) Handles StartRecordingToolStripButton.Click, _
+                                                                                             StartRecordingToolStripMenuItem.Click, _
+                                                                                             StartRecording2ToolStripMenuItem.Click
+        Me.StartAutoRecord()
+    End Sub
+
+    Private Sub StopRecordingToolStripButton_Click(sender As Object, e As EventArgs) Handles StopRecordingToolStripButton.Click, _
+                                                                                            StopRecordingToolStripMenuItem.Click, _
+                                                                                            StopRecording2ToolStripMenuItem.Click
+        Me.StopAutoRecord()
+    End Sub
 #End Region ' Auto Record
+
+#Region "Download"
+    Private Sub DownloadSoundDatasetsToolStripButton_Click(sender As Object, e As EventArgs) Handles DownloadSoundDatasetsToolStripButton.Click, _
+                                                                                                    DownloadSoundDatasetsToolStripMenuItem.Click, _
+                                                                                                    DownloadSoundDatasets2ToolStripMenuItem.Click
+        SoundDatasetsGetter.DownloadSoundDatasets(Me, Me.Meter.Protocol)
+    End Sub
+
+    Private Sub DownloadNoiseDatasetsToolStripButton_Click(sender As Object, e As EventArgs) Handles DownloadNoiseDatasetsToolStripButton.Click, _
+                                                                                                    DownloadNoiseDatasetsToolStripMenuItem.Click, _
+                                                                                                    DownloadNoiseDatasets2ToolStripMenuItem.Click
+        NoiseDatasetsGetter.DownloadNoiseDatasets(Me, Me.Meter.Protocol)
+    End Sub
+#End Region ' Download
 
 End Class ' MainForm

@@ -144,6 +144,7 @@ Partial Class MainForm
         '
         'ViewSoundChartToolStripMenuItem
         '
+        Me.ViewSoundChartToolStripMenuItem.CheckOnClick = True
         resources.ApplyResources(Me.ViewSoundChartToolStripMenuItem, "ViewSoundChartToolStripMenuItem")
         Me.ViewSoundChartToolStripMenuItem.Name = "ViewSoundChartToolStripMenuItem"
         '
@@ -469,6 +470,7 @@ Partial Class MainForm
         '
         'ViewSoundChart2ToolStripMenuItem
         '
+        Me.ViewSoundChart2ToolStripMenuItem.CheckOnClick = True
         resources.ApplyResources(Me.ViewSoundChart2ToolStripMenuItem, "ViewSoundChart2ToolStripMenuItem")
         Me.ViewSoundChart2ToolStripMenuItem.Name = "ViewSoundChart2ToolStripMenuItem"
         '

@@ -283,7 +283,10 @@ Partial Public Class NoiseDataListForm
   Private m_nFirstCharOnPage As Integer
   Private NoiseDoseReport As RichTextBoxEx
 
-  Private Function GetUserInformation() As Boolean
+  ''' <summary>
+  ''' Also the main window's user-information command.
+  ''' </summary>
+  Friend Shared Function GetUserInformation(ByVal owner As IWin32Window) As Boolean
     Using reportUserForm As New NoiseReportUserForm
       reportUserForm.UserCompanyNameTextBox.Text = My.Settings.UserCompanyName
       reportUserForm.UserWearerNameTextBox.Text = My.Settings.UserWearerName
@@ -296,7 +299,7 @@ Partial Public Class NoiseDataListForm
 
 
       ' The entered details are saved to settings only when the dialog returns OK.
-      Dim accepted As Boolean = (reportUserForm.ShowDialog(Me) = Windows.Forms.DialogResult.OK)
+      Dim accepted As Boolean = (reportUserForm.ShowDialog(owner) = Windows.Forms.DialogResult.OK)
 
       If (accepted) Then
         My.Settings.UserCompanyName = reportUserForm.UserCompanyNameTextBox.Text
@@ -362,7 +365,7 @@ Partial Public Class NoiseDataListForm
   Private Sub PrintToolStripButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
   PrintToolStripButton.Click
     ' A cancelled details dialog stops here, so nothing is printed.
-    If (Not GetUserInformation()) Then Exit Sub
+    If (Not GetUserInformation(Me)) Then Exit Sub
 
     NoiseDoseReport = GetSelectedNoiseDoseReport()
     ' The printer dialog appears only until it has been confirmed once. After that, prints reuse
@@ -374,7 +377,7 @@ Partial Public Class NoiseDataListForm
 
   Private Sub PrintPreviewToolStripButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
    PrintPreviewToolStripButton.Click
-    If (Not GetUserInformation()) Then Exit Sub
+    If (Not GetUserInformation(Me)) Then Exit Sub
 
     NoiseDoseReport = GetSelectedNoiseDoseReport()
     Using previewDialog As New PrintPreviewDialog

@@ -1,0 +1,217 @@
+Imports System.Diagnostics
+Imports System.Reflection
+Imports Program = Selverix.Devices.My
+Imports Selverix.Devices.NoiseMeasurement
+Imports Selverix.Devices.SoundMeasurement
+
+''' <summary>
+''' The main window (its default instance, which the download code uses) against the meter stand-in
+''' on a socat pty pair of its own, PortName pointing at it. Needs the stand-in built and the pty
+''' shim in LD_PRELOAD: eval "$(bash stubs/start-meter.sh build)".
+''' </summary>
+Public Class MainFormTests
+    Implements IDisposable
+
+    Private Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+    Private ReadOnly Root As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+    Private ReadOnly Link As String = "/tmp/selverix-main-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    Private ReadOnly PortName As String = Link & "-pc"
+    Private Line, MeterStandIn As Process
+    Private ReadOnly Form As MainForm
+
+    Public Sub New()
+        Do Until Directory.Exists(Path.Combine(Root.FullName, "stubs"))
+            Root = Root.Parent
+        Loop
+        StartMeter()
+        Program.Settings.PortName = PortName
+        Program.Settings.MainFormLocation = New Point(-1, -1)
+        Form = Program.MyProject.Forms.MainForm
+        ' Graphic mode would start as soon as the pointer is over the meter.
+        Form.GraphicModeToolStripMenuItem.Checked = False
+        Form.Show()
+        Assert.True(Pump(Function() Form.PortStatusToolStripStatusLabel.Text = PortName), "No meter on " & PortName & ": is the pty shim in LD_PRELOAD?")
+    End Sub
+
+    ''' <summary>
+    ''' The port comes as a plugged-in meter's does: once the meter runs.
+    ''' </summary>
+    Private Sub StartMeter()
+        Line = Process.Start("socat", String.Format("pty,raw,echo=0,link={0}-plug pty,raw,echo=0,link={0}-meter", Link))
+        Assert.True(Pump(Function() File.Exists(Link & "-plug") AndAlso File.Exists(Link & "-meter")))
+        MeterStandIn = Process.Start(New ProcessStartInfo("mono", String.Format("{0}/stubs/MeterStandIn/bin/Debug/net48/MeterStandIn.exe {1}-meter", Root.FullName, Link)) With {.UseShellExecute = False})
+        Dim ready As Date = Date.Now.AddSeconds(2)
+        Pump(Function() Date.Now > ready)
+        File.Move(Link & "-plug", PortName)
+    End Sub
+
+    Private Shared Function Pump(condition As Func(Of Boolean)) As Boolean
+        Dim until As Date = Date.Now.AddSeconds(15)
+        Do Until condition() OrElse Date.Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Return condition()
+    End Function
+
+    ''' <summary>
+    ''' Runs action while a timer hands the first modal window to answer.
+    ''' </summary>
+    Private Shared Sub Answering(action As Action, answer As Action(Of Form))
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick,
+                Sub()
+                    Dim dialog As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                    If dialog Is Nothing Then Exit Sub
+                    timer.Stop()
+                    answer(dialog)
+                End Sub
+            timer.Start()
+            action()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The meter picture as drawn, with the LCD and the keys over it.
+    ''' </summary>
+    Private Function Picture() As Bitmap
+        Dim bitmap As New Bitmap(Form.MeterPictureBox.Width, Form.MeterPictureBox.Height)
+        Form.MeterPictureBox.DrawToBitmap(bitmap, New Rectangle(Point.Empty, bitmap.Size))
+        Return bitmap
+    End Function
+
+    Private Shared Function CountPixels(bitmap As Bitmap, width As Integer, match As Func(Of Color, Boolean)) As Integer
+        Return Enumerable.Range(0, width * bitmap.Height).Count(Function(i) match(bitmap.GetPixel(i Mod width, i \ width)))
+    End Function
+
+    <Fact>
+    Public Sub Start_OpensCentredConnectedWithTheCountsInTheStatusBar()
+        Dim screen As Rectangle = System.Windows.Forms.Screen.PrimaryScreen.Bounds
+        Assert.Equal(New Point((screen.Width - Form.Width) \ 2, (screen.Height - Form.Height) \ 2), Form.Location)
+        Assert.NotNull(Form.MeterPictureBox.Image)
+        Assert.Equal(PortName, Form.PortStatusToolStripStatusLabel.Text)
+        Assert.True(Pump(Function() Form.SoundLogCountToolStripStatusLabel.Text.StartsWith("5/") AndAlso Form.NoiseLogCountToolStripStatusLabel.Text.StartsWith("3/")))
+        Assert.True(Pump(Function() Form.DateTimeToolStripStatusLabel.Text.Contains(Date.Now.ToString("d"))))
+        Assert.True(Form.DownloadSoundDatasetsToolStripButton.Enabled AndAlso Form.StartRecordingToolStripButton.Enabled)
+        Assert.False(Form.StopRecordingToolStripButton.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub KeyClickedOnThePictureReachesTheMeterAndItsLcdFollows()
+        ' Lit segments are the dark blocks left of the keys.
+        Dim lit As Func(Of Integer) = Function() CountPixels(Picture(), 260, Function(c) c.R < 64)
+        Assert.True(Pump(Function() lit() > 0))
+        ' POWER (key 0) turns the meter's display off.
+        Dim power As New MouseEventArgs(MouseButtons.Left, 1, 304, 33, 0)
+        GetType(Control).GetMethod("OnMouseDown", Flags).Invoke(Form.MeterPictureBox, {power})
+        GetType(Control).GetMethod("OnMouseUp", Flags).Invoke(Form.MeterPictureBox, {power})
+        Assert.True(Pump(Function() lit() = 0))
+    End Sub
+
+    <Fact>
+    Public Sub RealtimeChartsDrawLiveValuesAndClose()
+        Dim blue As Func(Of SoundDataGraphForm, Boolean) =
+            Function(chart)
+                Dim bitmap As New Bitmap(chart.SoundDataPlot.Width, chart.SoundDataPlot.Height)
+                chart.SoundDataPlot.DrawToBitmap(bitmap, New Rectangle(Point.Empty, bitmap.Size))
+                Return CountPixels(bitmap, bitmap.Width, Function(c) c.B > 200 AndAlso c.R < 100) > 0
+            End Function
+        Form.ViewSoundChartToolStripMenuItem.PerformClick()
+        Form.ViewNoiseChartToolStripMenuItem.PerformClick()
+        Dim noiseChart As NoiseDataGraphForm = CType(GetType(MainForm).GetField("RealtimeNoiseGraphForm", Flags).GetValue(Form), NoiseDataGraphForm)
+        Assert.True(Pump(Function() blue(Form.RealtimeSoundGraphForm) AndAlso blue(noiseChart)))
+
+        Form.ViewSoundChartToolStripMenuItem.PerformClick()
+        Assert.Null(Form.RealtimeSoundGraphForm)
+        noiseChart.Close()
+        Assert.False(Form.ViewNoiseChartToolStripButton.Checked)
+        Assert.True(noiseChart.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub GraphicModeShowsTheMeterAloneWhereItWas()
+        Dim location As Point = Form.Location
+        Dim meter As Point = Form.MeterPictureBox.PointToScreen(Point.Empty)
+        Form.GraphicMode2ToolStripMenuItem.PerformClick()
+        Assert.Equal(FormBorderStyle.None, Form.FormBorderStyle)
+        Assert.False(Form.MenuStrip1.Visible OrElse Form.ToolStrip1.Visible OrElse Form.TopStatusStrip.Visible OrElse Form.BottomStatusStrip.Visible)
+        Assert.Equal(MainForm.TransparentCOLOR_METER, Form.TransparencyKey)
+        Assert.Equal(meter, Form.MeterPictureBox.PointToScreen(Point.Empty))
+        Form.GraphicModeToolStripMenuItem.PerformClick()
+        Assert.Equal(FormBorderStyle.FixedSingle, Form.FormBorderStyle)
+        Assert.True(Form.MenuStrip1.Visible AndAlso Form.BottomStatusStrip.Visible)
+        Assert.Equal(location, Form.Location)
+    End Sub
+
+    <Fact>
+    Public Sub RecordingWritesTheLiveLevelEachIntervalUntilStopped()
+        Dim fileName As String = Link & ".sound"
+        Program.Settings.AutoStoreInterval = TimeSpan.FromSeconds(1)
+        Answering(AddressOf Form.StartRecordingToolStripButton.PerformClick,
+                  Sub(dialog)
+                      Dim fileDialog As FileDialog = CType(dialog.GetType().GetField("owner", Flags).GetValue(dialog), FileDialog)
+                      CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(fileDialog), ComboBox).Text = fileName
+                      CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(fileDialog), System.Windows.Forms.Button).PerformClick()
+                  End Sub)
+        Assert.True(Form.IsAutoRecordActive AndAlso Form.StopRecordingToolStripButton.Enabled)
+        Assert.True(Pump(Function() Form.AutoStore.Index >= 3 AndAlso Form.DateTimeToolStripStatusLabel.Text.Contains(" - #")))
+        Form.StopRecording2ToolStripMenuItem.PerformClick()
+        Dim count As Integer = Form.AutoStore.Index
+        Dim later As Date = Date.Now.AddSeconds(1.5)
+        Pump(Function() Date.Now > later)
+
+        Dim datasets As List(Of SoundLevelDataset)
+        Using reader As New SoundDatasetsReader(Nothing, fileName, "", "", 0)
+            datasets = CType(reader.Read(), List(Of SoundLevelDataset))
+        End Using
+        File.Delete(fileName)
+        Assert.Equal(count, datasets.Count)
+        Assert.All(datasets.Skip(1).Zip(datasets, Function(d, previous) d.DateTime - previous.DateTime), Sub(gap) Assert.True(gap >= TimeSpan.FromSeconds(1)))
+        Assert.True(Form.StartRecordingToolStripMenuItem.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub DownloadsShowTheMetersLogs()
+        Assert.True(Pump(Function() Form.DownloadSoundDatasetsToolStripButton.Enabled AndAlso Form.DownloadNoiseDatasets2ToolStripMenuItem.Enabled))
+        Form.DownloadSoundDatasetsToolStripButton.PerformClick()
+        Assert.Equal(Selverix.Devices.Text.MeterMemory, SoundDatasetsGetter.SoundDataForm.DataSource)
+        Form.DownloadNoiseDatasets2ToolStripMenuItem.PerformClick()
+        Assert.StartsWith(Selverix.Devices.Text.MeterMemory, NoiseDatasetsGetter.NoiseDataForm.Text)
+        SoundDatasetsGetter.SoundDataForm.Close()
+        NoiseDatasetsGetter.NoiseDataForm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub PortMonitorGoesOfflineWhenThePortGoesAndReconnectsWhenItComes()
+        MeterStandIn.Kill()
+        Line.Kill()
+        File.Delete(PortName)
+        File.Delete(Link & "-meter")
+        Assert.True(Pump(Function() Form.PortStatusToolStripStatusLabel.Text = "No COM"))
+        Assert.False(Form.DownloadSoundDatasetsToolStripButton.Enabled)
+        StartMeter()
+        Assert.True(Pump(Function() Form.PortStatusToolStripStatusLabel.Text = PortName))
+    End Sub
+
+    <Fact>
+    Public Sub UserInformationIsKeptOnOkNotOnCancel()
+        For Each pair In {("Acme", True), ("Other", False)}
+            Answering(AddressOf Form.UserInformationToolStripMenuItem.PerformClick,
+                      Sub(dialog)
+                          Dim user As NoiseReportUserForm = CType(dialog, NoiseReportUserForm)
+                          user.UserCompanyNameTextBox.Text = pair.Item1
+                          If pair.Item2 Then user.OK_Button.PerformClick() Else user.Cancel_Button.PerformClick()
+                      End Sub)
+        Next
+        Assert.Equal("Acme", Program.Settings.UserCompanyName)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Form.Close()
+        For Each p As Process In {MeterStandIn, Line}
+            If p IsNot Nothing AndAlso Not p.HasExited Then p.Kill()
+        Next
+        File.Delete(PortName)
+        File.Delete(Link & "-meter")
+    End Sub
+End Class
