@@ -182,6 +182,8 @@ Public Class OptionsFormTests
         form.DoseRuleComboBox.SelectedIndex = 6
         form.DoseCriterionNumericUpDown.Value = 87D
         Dim rules As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".dose")
+        ' The file dialogs start in the saved folder (Mono's default, the desktop, may not exist).
+        Program.Settings.NoiseConfigSaveFolder = Path.GetTempPath()
         Assert.Empty(Answering(Sub() form.DoseSetupExportButton.PerformClick(), rules))
         form.DoseCriterionNumericUpDown.Value = 88D
         Assert.Empty(Answering(Sub() form.DoseSetupImportButton.PerformClick(), rules))
