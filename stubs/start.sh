@@ -16,5 +16,7 @@ else
   sed -e 's#<value>COM1</value>#<value>'"$SELVERIX_PORT"'</value>#' src/bin/Debug/net48/SelverixDevices.exe.config > "$dir/user.config"
 fi
 if [ -z "$DISPLAY" ]; then Xvfb :99 >/dev/null 2>&1 & XVFB_PID=$!; export DISPLAY=:99; fi
+# Printing goes to CUPS (its PDF printer, from printer-driver-cups-pdf, writes ~/PDF/*.pdf).
+command -v cupsd >/dev/null && { pgrep -x cupsd >/dev/null || cupsd; }
 mono "$exe"
 
