@@ -13,16 +13,12 @@ Public Class MainFormTests
     Implements IDisposable
 
     Private Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-    Private ReadOnly Root As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
     Private ReadOnly Link As String = "/tmp/selverix-main-" & Guid.NewGuid().ToString("N").Substring(0, 8)
     Private ReadOnly PortName As String = Link & "-pc"
     Private Line, MeterStandIn As Process
     Private ReadOnly Form As MainForm
 
     Public Sub New()
-        Do Until Directory.Exists(Path.Combine(Root.FullName, "stubs"))
-            Root = Root.Parent
-        Loop
         StartMeter()
         Program.Settings.PortName = PortName
         Program.Settings.MainFormLocation = New Point(-1, -1)
@@ -37,22 +33,13 @@ Public Class MainFormTests
     ''' The port comes as a plugged-in meter's does: once the meter runs.
     ''' </summary>
     Private Sub StartMeter()
-        Line = Process.Start("socat", String.Format("pty,raw,echo=0,link={0}-plug pty,raw,echo=0,link={0}-meter", Link))
-        Assert.True(Pump(Function() File.Exists(Link & "-plug") AndAlso File.Exists(Link & "-meter")))
-        MeterStandIn = Process.Start(New ProcessStartInfo("mono", String.Format("{0}/stubs/MeterStandIn/bin/Debug/net48/MeterStandIn.exe {1}-meter", Root.FullName, Link)) With {.UseShellExecute = False})
+        Dim started As Process() = TestMeter.StartMeter(Link, Link & "-plug")
+        Line = started(0)
+        MeterStandIn = started(1)
         Dim ready As Date = Date.Now.AddSeconds(2)
         Pump(Function() Date.Now > ready)
         File.Move(Link & "-plug", PortName)
     End Sub
-
-    Private Shared Function Pump(condition As Func(Of Boolean)) As Boolean
-        Dim until As Date = Date.Now.AddSeconds(15)
-        Do Until condition() OrElse Date.Now > until
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-        Return condition()
-    End Function
 
     ''' <summary>
     ''' Runs action while a timer hands the first modal window to answer.
@@ -211,10 +198,6 @@ Public Class MainFormTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Form.Close()
-        For Each p As Process In {MeterStandIn, Line}
-            If p IsNot Nothing AndAlso Not p.HasExited Then p.Kill()
-        Next
-        File.Delete(PortName)
-        File.Delete(Link & "-meter")
+        StopMeter({MeterStandIn, Line}, PortName, Link & "-meter")
     End Sub
 End Class

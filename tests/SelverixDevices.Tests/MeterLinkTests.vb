@@ -15,29 +15,17 @@ Public Class MeterLinkTests
     Private ReadOnly Meter As New Selverix.Devices.Meter
 
     Public Sub New()
-        Dim stubs As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        Do Until Directory.Exists(Path.Combine(stubs.FullName, "stubs"))
-            stubs = stubs.Parent
-        Loop
         Link = "/tmp/selverix-test-" & Guid.NewGuid().ToString("N").Substring(0, 8)
         PortName = Link & "-pc"
-        Line = Process.Start("socat", String.Format("pty,raw,echo=0,link={0} pty,raw,echo=0,link={1}-meter", PortName, Link))
-        Assert.True(Wait(Function() File.Exists(PortName) AndAlso File.Exists(Link & "-meter")))
-        MeterStandIn = Process.Start(New ProcessStartInfo("mono", String.Format("{0}/stubs/MeterStandIn/bin/Debug/net48/MeterStandIn.exe {1}-meter", stubs.FullName, Link)) With {.UseShellExecute = False})
+        Dim started As Process() = StartMeter(Link, PortName)
+        Line = started(0)
+        MeterStandIn = started(1)
     End Sub
-
-    Private Shared Function Wait(condition As Func(Of Boolean)) As Boolean
-        Dim until As Date = Date.Now.AddSeconds(10)
-        Do Until condition() OrElse Date.Now > until
-            Threading.Thread.Sleep(20)
-        Loop
-        Return condition()
-    End Function
 
     Private Sub Connect()
         Dim connecter As New Selverix.Communication.Connecter(Meter.Protocol, PortName)
         connecter.Start()
-        Assert.True(Wait(Function() Not connecter.Enabled))
+        Assert.True(Pump(Function() Not connecter.Enabled))
         Assert.True(Meter.IsOnline, "No meter on " & PortName & ": is the pty shim in LD_PRELOAD?")
     End Sub
 
@@ -51,7 +39,7 @@ Public Class MeterLinkTests
 
         MeterStandIn.Kill()
         ' The 200 ms queries of the main window go unanswered.
-        Assert.True(Wait(Function()
+        Assert.True(Pump(Function()
                              Meter.Protocol.SendRequest(New Requests.Request(RequestCommand.SendMeterInformation))
                              Return offline
                          End Function))
@@ -86,7 +74,7 @@ Public Class MeterLinkTests
         ' As the main window: Yes sends EraseMeterData, the meter's answer is confirmed.
         AddHandler Meter.Protocol.ResponseEraseMeterData, Sub(sender, e) Meter.Protocol.SendRequest(New Requests.Request(RequestCommand.EraseConfirm))
         Meter.Protocol.SendRequest(New Requests.Request(RequestCommand.EraseMeterData))
-        Assert.True(Wait(Function() Meter.Information.SlmCount = 0 AndAlso Meter.Information.NdmCount = 0))
+        Assert.True(Pump(Function() Meter.Information.SlmCount = 0 AndAlso Meter.Information.NdmCount = 0))
     End Sub
 
     <Fact>
@@ -101,10 +89,6 @@ Public Class MeterLinkTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Meter.Dispose()
-        For Each p As Process In {MeterStandIn, Line}
-            If p IsNot Nothing AndAlso Not p.HasExited Then p.Kill()
-        Next
-        File.Delete(PortName)
-        File.Delete(Link & "-meter")
+        StopMeter({MeterStandIn, Line}, PortName, Link & "-meter")
     End Sub
 End Class

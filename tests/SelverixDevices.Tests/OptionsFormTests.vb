@@ -18,13 +18,9 @@ Public Class OptionsFormTests
     Private ReadOnly Sent As New List(Of String)
 
     Public Sub New()
-        Dim root As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        Do Until Directory.Exists(Path.Combine(root.FullName, "stubs"))
-            root = root.Parent
-        Loop
-        Line = Process.Start("socat", String.Format("pty,raw,echo=0,link={0}-pc pty,raw,echo=0,link={0}-meter", Link))
-        Assert.True(Pump(Function() File.Exists(Link & "-pc") AndAlso File.Exists(Link & "-meter")))
-        MeterStandIn = Process.Start(New ProcessStartInfo("mono", String.Format("{0}/stubs/MeterStandIn/bin/Debug/net48/MeterStandIn.exe {1}-meter", root.FullName, Link)) With {.UseShellExecute = False})
+        Dim started As Process() = StartMeter(Link, Link & "-pc")
+        Line = started(0)
+        MeterStandIn = started(1)
         Dim record As EventHandler(Of Selverix.Communication.Responses.ResponseEventArgs) = Sub(sender, e) Sent.Add(CType(e.Response.Command, RequestCommand).ToString())
         With Meter.Protocol
             AddHandler .ResponseSetAlarmSetting, record
@@ -36,15 +32,6 @@ Public Class OptionsFormTests
         Program.Settings.ManufactureMode = False
         Program.Settings.SynchronizeMeterWithPcTime = False
     End Sub
-
-    Private Shared Function Pump(condition As Func(Of Boolean)) As Boolean
-        Dim until As Date = Date.Now.AddSeconds(15)
-        Do Until condition() OrElse Date.Now > until
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-        Return condition()
-    End Function
 
     Private Sub Connect()
         Dim connecter As New Selverix.Communication.Connecter(Meter.Protocol, Link & "-pc")
@@ -214,10 +201,6 @@ Public Class OptionsFormTests
         Meter.Dispose()
         ' The settings the tests changed go back to the saved ones.
         Program.Settings.Reload()
-        For Each p As Process In {MeterStandIn, Line}
-            If p IsNot Nothing AndAlso Not p.HasExited Then p.Kill()
-        Next
-        File.Delete(Link & "-pc")
-        File.Delete(Link & "-meter")
+        StopMeter({MeterStandIn, Line}, Link & "-pc", Link & "-meter")
     End Sub
 End Class
