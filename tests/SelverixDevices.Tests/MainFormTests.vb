@@ -136,7 +136,6 @@ Public Class MainFormTests
         Program.Settings.AutoStoreInterval = TimeSpan.FromSeconds(1)
         ' The dialog opens there (else in the folder it last showed, which may be gone).
         Program.Settings.SoundDataSaveFolder = Path.GetTempPath()
-        Program.Settings.SoundDataSaveFolder = Path.GetTempPath()
         Answering(AddressOf Form.StartRecordingToolStripButton.PerformClick,
                   Sub(dialog)
                       Dim fileDialog As FileDialog = CType(dialog.GetType().GetField("owner", Flags).GetValue(dialog), FileDialog)
