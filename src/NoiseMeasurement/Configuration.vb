@@ -129,15 +129,11 @@ Namespace NoiseMeasurement
         End Function
 
         Public Shared Function GetFileNameForOpen(folder As String) As String
-            Using dialog As New OpenFileDialog With {.Title = Text.ImportNoiseConfig, .Filter = Text.NoiseConfigFileFilter, .InitialDirectory = folder}
-                Return If(dialog.ShowDialog() = DialogResult.OK, dialog.FileName, "")
-            End Using
+            Return Selverix.Utilities.GetFileName(New OpenFileDialog, Text.ImportNoiseConfig, Text.NoiseConfigFileFilter, folder)
         End Function
 
         Public Shared Function GetFileNameForSave(folder As String) As String
-            Using dialog As New SaveFileDialog With {.Title = Selverix.Text.SaveFile, .Filter = Text.NoiseConfigFileFilter, .InitialDirectory = folder}
-                Return If(dialog.ShowDialog() = DialogResult.OK, dialog.FileName, "")
-            End Using
+            Return Selverix.Utilities.GetFileName(New SaveFileDialog, Selverix.Text.SaveFile, Text.NoiseConfigFileFilter, folder)
         End Function
     End Class
 End Namespace

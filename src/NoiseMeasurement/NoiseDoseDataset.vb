@@ -91,17 +91,12 @@ Namespace NoiseMeasurement
             Return EndReasonTexts(reason)
         End Function
 
-        ''' <returns>The chosen file, or "" when cancelled.</returns>
         Public Shared Function GetFileNameForOpenNoiseDatasets(folder As String) As String
-            Using dialog As New OpenFileDialog With {.Title = Text.OpenNoiseDatasetsFile, .Filter = Text.NoiseDatasetsFileFilter, .InitialDirectory = folder}
-                Return If(dialog.ShowDialog() = DialogResult.OK, dialog.FileName, "")
-            End Using
+            Return Selverix.Utilities.GetFileName(New OpenFileDialog, Text.OpenNoiseDatasetsFile, Text.NoiseDatasetsFileFilter, folder)
         End Function
 
         Public Shared Function GetFileNameForSaveNoiseDatasets(folder As String) As String
-            Using dialog As New SaveFileDialog With {.Title = Text.SaveNoiseDatasetsFile, .Filter = Text.NoiseDatasetsFileFilter, .InitialDirectory = folder}
-                Return If(dialog.ShowDialog() = DialogResult.OK, dialog.FileName, "")
-            End Using
+            Return Selverix.Utilities.GetFileName(New SaveFileDialog, Text.SaveNoiseDatasetsFile, Text.NoiseDatasetsFileFilter, folder)
         End Function
 
         ''' <summary>

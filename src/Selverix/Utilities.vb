@@ -60,4 +60,19 @@ Namespace Global.Selverix.Utilities
             Next
         End Sub
     End Class
+
+    Public Module FileDialogs
+        ''' <summary>
+        ''' Shows dialog (then disposes it) starting in folder.
+        ''' </summary>
+        ''' <returns>The chosen file, or "" when cancelled.</returns>
+        Public Function GetFileName(dialog As FileDialog, title As String, filter As String, folder As String) As String
+            Using dialog
+                dialog.Title = title
+                dialog.Filter = filter
+                dialog.InitialDirectory = folder
+                Return If(dialog.ShowDialog() = DialogResult.OK, dialog.FileName, "")
+            End Using
+        End Function
+    End Module
 End Namespace

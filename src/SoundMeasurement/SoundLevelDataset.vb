@@ -149,17 +149,12 @@ Namespace SoundMeasurement
             Return MeasureRangeTexts(range)
         End Function
 
-        ''' <returns>The chosen file, or "" when cancelled.</returns>
         Public Shared Function GetFileNameForOpenSoundDatasets(folder As String) As String
-            Using dialog As New OpenFileDialog With {.Title = Text.OpenSoundDatasetsFile, .Filter = Text.SoundDatasetsFileFilter, .InitialDirectory = folder}
-                Return If(dialog.ShowDialog() = DialogResult.OK, dialog.FileName, "")
-            End Using
+            Return Selverix.Utilities.GetFileName(New OpenFileDialog, Text.OpenSoundDatasetsFile, Text.SoundDatasetsFileFilter, folder)
         End Function
 
         Public Shared Function GetFileNameForSaveSoundDatasets(folder As String) As String
-            Using dialog As New SaveFileDialog With {.Title = Selverix.Text.SaveFile, .Filter = Text.SoundDatasetsFileFilter, .InitialDirectory = folder}
-                Return If(dialog.ShowDialog() = DialogResult.OK, dialog.FileName, "")
-            End Using
+            Return Selverix.Utilities.GetFileName(New SaveFileDialog, Selverix.Text.SaveFile, Text.SoundDatasetsFileFilter, folder)
         End Function
     End Class
 End Namespace
