@@ -380,6 +380,9 @@ Partial Public Class OptionsForm
 				For index As Integer = 0 To 6
 					NoiseDoseConfiguration(index) = Configuration.Read(binaryReader)
 				Next
+				If Not IsNoiseDoseConfigOK(NoiseDoseConfiguration) Then
+					Throw New InvalidDataException()
+				End If
 
 				If DoseRuleComboBox.SelectedIndex < 0 Then
 					' Selecting index 0 raises SelectedIndexChanged, which loads the controls. An
@@ -528,7 +531,7 @@ Partial Public Class OptionsForm
 	Private Sub Options_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) _
 	  Handles DoseSerialTextBox.TextChanged, _
 	   MeterSerialTextBox.TextChanged, MicroPhoneSerialTextBox.TextChanged, _
-	   SplAlarmNumericUpDown.ValueChanged, _
+	   SplAlarmNumericUpDown.ValueChanged, PeakAlarmNumericUpDown.ValueChanged, _
 	   RealTimeSoundGraphYScaleMinNumericUpDown.ValueChanged, RealTimeSoundGraphYScaleMaxNumericUpDown.ValueChanged, _
 	   RecordedSoundGraphYScaleAutoCheckBox.CheckedChanged, RecordedSoundGraphYScaleMinNumericUpDown.ValueChanged, RecordedSoundGraphYScaleMaxNumericUpDown.ValueChanged, _
 	   MeterAutoLoggingCheckBox.CheckedChanged, MeterAutoRecordIntervalDateTimePicker.ValueChanged, _

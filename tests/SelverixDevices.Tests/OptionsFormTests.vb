@@ -138,15 +138,14 @@ Public Class OptionsFormTests
     Public Sub Apply_SendsOnlyTheChangedGroupsAndTheMeterKeepsThem()
         Connect()
         Dim form As OptionsForm = Open()
-        form.SplAlarmNumericUpDown.Value = 92.5D
-        form.DoseRuleComboBox.SelectedIndex = 6
-        form.DoseCriterionNumericUpDown.Value = 87D
+        form.PeakAlarmNumericUpDown.Value = 128D
         form = Apply(form)
-        Assert.Equal({"SetAlarmSetting", "SetNoiseConfig"}, Sent)
-        form.DoseRuleComboBox.SelectedIndex = 6
-        Assert.Equal({92.5D, 87D}, {form.SplAlarmNumericUpDown.Value, form.DoseCriterionNumericUpDown.Value})
+        Assert.Equal({"SetAlarmSetting"}, Sent)
+        Assert.Equal(128D, form.PeakAlarmNumericUpDown.Value)
 
         Sent.Clear()
+        form.DoseRuleComboBox.SelectedIndex = 6
+        form.DoseCriterionNumericUpDown.Value = 87D
         form.OffsetFrequencyWeightComboBox.SelectedIndex = 1
         form.OffsetRangeComboBox.SelectedIndex = 0
         form.OffsetNumericUpDown.Value = 1.5D
@@ -154,7 +153,9 @@ Public Class OptionsFormTests
         ' As the user: through the picker's own Value, not the program's.
         CType(form.MeterDateDateTimePicker, DateTimePicker).Value = Date.Today.AddDays(10)
         form = Apply(form)
-        Assert.Equal({"SetOffsetSettings", "SetDateTime", "SetMeterConfig"}, Sent)
+        Assert.Equal({"SetOffsetSettings", "SetDateTime", "SetMeterConfig", "SetNoiseConfig"}, Sent)
+        form.DoseRuleComboBox.SelectedIndex = 6
+        Assert.Equal(87D, form.DoseCriterionNumericUpDown.Value)
         form.OffsetFrequencyWeightComboBox.SelectedIndex = 1
         form.OffsetRangeComboBox.SelectedIndex = 2
         Assert.Equal(1.5D, form.OffsetNumericUpDown.Value)
@@ -181,6 +182,16 @@ Public Class OptionsFormTests
         Assert.Equal({Selverix.Text.UnknownFileFormat}, Answering(Sub() form.DoseSetupImportButton.PerformClick(), other))
         Assert.Equal(87D, form.DoseCriterionNumericUpDown.Value)
         Assert.True(form.ApplyButton.Enabled)
+
+        ' The right header with a bad rule inside: the first rule's Range (after the 14-byte header) is 7.
+        Dim bytes() As Byte = File.ReadAllBytes(rules)
+        bytes(15) = 7
+        File.WriteAllBytes(other, bytes)
+        form.DoseCriterionNumericUpDown.Value = 86D
+        Assert.Equal({Selverix.Text.GetFileDataErrorMessage(other, Nothing)}, Answering(Sub() form.DoseSetupImportButton.PerformClick(), other))
+        form.DoseRuleComboBox.SelectedIndex = 0
+        form.DoseRuleComboBox.SelectedIndex = 6
+        Assert.Equal(86D, form.DoseCriterionNumericUpDown.Value)
         File.Delete(rules)
         File.Delete(other)
     End Sub
