@@ -397,8 +397,8 @@ Partial Public Class OptionsForm
 
     ''' <summary>
     ''' This handler is never removed. It also receives the replies to the timer's polling, so the
-    ''' pickers the user has not changed show the meter clock on every response. The download is advanced only when it is at
-    ''' the DateTime step.
+    ''' pickers the user has not changed show the meter clock on every response. The download is
+    ''' advanced only when it is at the DateTime step.
     ''' </summary>
     Private Sub Protocol_ResponseGetDateTime(ByVal sender As Object, ByVal e As Selverix.Communication.Responses.ResponseEventArgs)
         UIThread(Me, Sub() SetMeterDateTime(e.Response.Data))

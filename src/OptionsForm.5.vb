@@ -25,7 +25,7 @@ Partial Public Class OptionsForm
     End Enum
 
     ''' <summary>
-    ''' Sound data received from the meter; nothing here keeps it once the link is down.
+    ''' Sound data from the meter. Nothing in this dialog adds to it; the link going down clears it.
     ''' </summary>
     Private ReadOnly CobraSoundLevelMeterDataReceiver As New List(Of Selverix.Devices.SoundMeasurement.SoundLevelDataset)
 
@@ -199,14 +199,12 @@ Partial Public Class OptionsForm
     End Sub
 
     ''' <summary>
-    ''' Moves the running download or update on to the given step.
+    ''' Moves the running download on to the given step.
     ''' </summary>
     Private Sub SetMeterSetup(ByVal [step] As MeterSetup)
         Select Case Status
             Case MyStatus.DownloadMeterSetup
                 MeterSetupStep = DownloadMeterSetup([step])
-            Case MyStatus.UpdateMeterSetup
-                MeterSetupStep = UpdateMeterSetup([step])
         End Select
     End Sub
 

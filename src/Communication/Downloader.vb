@@ -119,9 +119,9 @@ Namespace Global.Selverix.Communication
       Dim p = Progress
       Dim done As Integer = Index, count As Integer = ItemCount
       If p.IsHandleCreated Then p.BeginInvoke(Sub()
-                      p.MessageLabel.Text = String.Format("{0} / {1}", done, count)
-                      If count > 0 Then p.ShowProgressBar(done, count)
-                    End Sub)
+                                                  p.MessageLabel.Text = String.Format("{0} / {1}", done, count)
+                                                  If count > 0 Then p.ShowProgressBar(done, count)
+                                              End Sub)
     End Sub
 
     Private Sub CloseProgress()

@@ -145,13 +145,6 @@ Namespace Communication
       Return Enumerable.Range(0, RuleCount).Select(Function(i) Configuration.Read(reader)).ToArray()
     End Function
 
-    Public Shared Sub WriteSoundDatasets(datasets As IList(Of SoundLevelDataset), writer As BinaryWriter)
-      writer.Write(datasets.Count)
-      For Each dataset As SoundLevelDataset In datasets
-        dataset.Write(writer)
-      Next
-    End Sub
-
     Public Shared Function ReadSoundDatasets(reader As System.IO.BinaryReader) As List(Of SoundLevelDataset)
       Return Enumerable.Range(0, reader.ReadInt32()).Select(Function(i) SoundLevelDataset.Read(reader)).ToList()
     End Function

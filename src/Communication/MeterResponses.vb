@@ -10,13 +10,6 @@ Namespace Communication.Responses
     Public SLMEnabled As Boolean
     Public SlmCount, SlmCapacity, NdmCount, NdmCapacity As Integer
 
-    Public Sub Write(writer As BinaryWriter)
-      writer.Write(SLMEnabled)
-      For Each value As Integer In {SlmCount, SlmCapacity, NdmCount, NdmCapacity}
-        writer.Write(value)
-      Next
-    End Sub
-
     Public Shared Function Read(reader As System.IO.BinaryReader) As DeviceInformation
       Return New DeviceInformation With {.SLMEnabled = reader.ReadBoolean(), .SlmCount = reader.ReadInt32(), .SlmCapacity = reader.ReadInt32(),
                                          .NdmCount = reader.ReadInt32(), .NdmCapacity = reader.ReadInt32()}

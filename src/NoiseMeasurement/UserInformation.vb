@@ -25,12 +25,6 @@ Namespace NoiseMeasurement
             End Get
         End Property
 
-        Public Shared Sub Write(userInformation As UserInformation, writer As System.IO.BinaryWriter)
-            For Each field As String In userInformation.Fields
-                writer.Write(If(field, ""))
-            Next
-        End Sub
-
         Public Shared Function Read(reader As System.IO.BinaryReader) As UserInformation
             Return New UserInformation(reader.ReadString(), reader.ReadString(), reader.ReadString(), reader.ReadString(),
                                        reader.ReadString(), reader.ReadString(), reader.ReadString(), reader.ReadString())

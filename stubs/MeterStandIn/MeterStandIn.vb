@@ -100,10 +100,16 @@ Module MeterStandIn
     End Get
   End Property
 
-  Private Function Information() As DeviceInformation
-    Return New DeviceInformation With {.SLMEnabled = Config.SLMEnabled, .SlmCount = SoundLogs.Count, .SlmCapacity = 1000,
-                                       .NdmCount = NoiseLogs.Count, .NdmCapacity = 100}
-  End Function
+  ''' <summary>
+  ''' The counts as DeviceInformation.Read takes them: SLM enabled, then SLM count and capacity, NDM count
+  ''' and capacity.
+  ''' </summary>
+  Private Sub WriteInformation(writer As BinaryWriter)
+    writer.Write(Config.SLMEnabled)
+    For Each value As Integer In {SoundLogs.Count, 1000, NoiseLogs.Count, 100}
+      writer.Write(value)
+    Next
+  End Sub
 
   Private Function NowDataset() As SoundLevelDataset
     Return New SoundLevelDataset(Math.Round(Level + Offsets(Range, Weight) + If(Kind = RecordKind.Peak, 12, 0), 1), Range, Kind, TimeWeight, Weight, Clock)
@@ -129,14 +135,14 @@ Module MeterStandIn
     End If
     Select Case command
       Case RequestCommand.SendMeterInformation, RequestCommand.ReadSoundDeviceInfo, RequestCommand.GetDoseInformation
-        Send(command, AddressOf Information().Write)
+        Send(command, AddressOf WriteInformation)
       Case RequestCommand.EraseConfirm
         If EraseAsked Then
           SoundLogs.Clear()
           NoiseLogs.Clear()
         End If
         EraseAsked = False
-        Send(command, AddressOf Information().Write)
+        Send(command, AddressOf WriteInformation)
       Case RequestCommand.EraseMeterData
         EraseAsked = True
         Send(command)
@@ -144,7 +150,11 @@ Module MeterStandIn
         Send(command, AddressOf NowDataset().Write)
       Case RequestCommand.ReadSoundDatasets
         Dim index As Integer = reader.ReadInt32(), count As Integer = reader.ReadInt32()
-        Send(command, Sub(w) Payload.WriteSoundDatasets(SoundLogs.Skip(index).Take(count).ToList(), w))
+        Send(command, Sub(w)
+                        Dim datasets As List(Of SoundLevelDataset) = SoundLogs.Skip(index).Take(count).ToList()
+                        w.Write(datasets.Count)
+                        datasets.ForEach(Sub(d) d.Write(w))
+                      End Sub)
       Case RequestCommand.ReadNoiseDataset
         Send(command, AddressOf NoiseLogs(reader.ReadInt16()).Write)
       Case RequestCommand.SendKeyStatus

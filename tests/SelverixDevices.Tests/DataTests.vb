@@ -274,7 +274,7 @@ Public Class DataTests
         Dim info As New UserInformation("Acme", "Wearer", "Plant 2", "Assembly", "Welder", "P-17", "ID-9", "Night shift")
         Using writer As New System.IO.BinaryWriter(File.Create(fileName))
             Selverix.IO.FileHeader.Write(UserInformation.FileHeader, writer, 1)
-            UserInformation.Write(info, writer)
+            Array.ForEach(info.Fields, AddressOf writer.Write)
         End Using
         Using reader As New NoiseUserInfoReader(Nothing, fileName, Text.ImportNoiseUserInformation, "", 0)
             Dim read As UserInformation = CType(reader.Read(), List(Of UserInformation)).Single()
