@@ -872,8 +872,10 @@ Partial Public Class MainForm
         Me.TransparencyKey = MyTransparencyKey
 
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Location = MyLocation
         Me.ResumeLayout()
+        ' The form moves back once laid out: moved first, its picture would pass under a pointer just
+        ' above it, and that MouseEnter would bring graphic mode back.
+        Me.Location = MyLocation
     End Sub
 
     Private Sub GraphicModeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GraphicModeToolStripMenuItem.Click, _

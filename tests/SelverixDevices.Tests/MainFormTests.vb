@@ -128,6 +128,23 @@ Public Class MainFormTests
         Assert.Equal(FormBorderStyle.FixedSingle, Form.FormBorderStyle)
         Assert.True(Form.MenuStrip1.Visible AndAlso Form.BottomStatusStrip.Visible)
         Assert.Equal(location, Form.Location)
+
+        ' Checked, the pointer onto the meter shows it alone; off through its top edge, the window moves
+        ' back once. A second move is the window flipping without end, which unchecking stops.
+        Cursor.Position = meter + New Size(100, -10)
+        Form.GraphicModeToolStripMenuItem.Checked = True
+        Cursor.Position = meter + New Size(100, 100)
+        Assert.True(Pump(Function() Form.FormBorderStyle = FormBorderStyle.None))
+        Dim moves As Integer = 0
+        AddHandler Form.LocationChanged, Sub()
+                                             moves += 1
+                                             If moves > 1 Then Form.GraphicModeToolStripMenuItem.Checked = False
+                                         End Sub
+        Cursor.Position = meter + New Size(100, -10)
+        Dim later As Date = Date.Now.AddSeconds(1)
+        Pump(Function() Date.Now > later)
+        Assert.Equal(1, moves)
+        Assert.Equal(location, Form.Location)
     End Sub
 
     <Fact>
