@@ -132,6 +132,13 @@ Public Class OptionsFormTests
         Assert.Equal(TimeSpan.FromSeconds(7), Program.Settings.AutoStoreInterval)
         Assert.Equal(111.5, Program.Settings.RecordedSoundGraphYScaleMax)
         Assert.Empty(Sent)
+        ' Kept over Exit (My.Settings' save, then its load): a setting never changed keeps its default.
+        Program.Settings.Save()
+        Program.Settings.Reload()
+        Assert.Equal(TimeSpan.FromSeconds(7), Program.Settings.AutoStoreInterval)
+        Assert.Equal(60, Program.Settings.RealtimeSoundGraphTimeWidth)
+        Program.Settings.Reset()
+        Program.Settings.Save()
     End Sub
 
     <Fact>
