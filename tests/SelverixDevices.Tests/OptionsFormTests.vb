@@ -1,5 +1,4 @@
 Imports System.Diagnostics
-Imports System.Reflection
 Imports Program = Selverix.Devices.My
 Imports Selverix.Devices.Communication
 
@@ -33,13 +32,6 @@ Public Class OptionsFormTests
         Program.Settings.SynchronizeMeterWithPcTime = False
     End Sub
 
-    Private Sub Connect()
-        Dim connecter As New Selverix.Communication.Connecter(Meter.Protocol, Link & "-pc")
-        connecter.Start()
-        Assert.True(Pump(Function() Not connecter.Enabled))
-        Assert.True(Meter.IsOnline)
-    End Sub
-
     ''' <summary>
     ''' Opens the dialog as the main window does (without ShowDialog) and waits for its download.
     ''' </summary>
@@ -60,41 +52,9 @@ Public Class OptionsFormTests
         Return Open()
     End Function
 
-    ''' <summary>
-    ''' Runs action while a timer answers every modal window: the first file dialog gets fileName
-    ''' typed in and its Open/Save button clicked, anything else is closed. Returns the message box texts
-    ''' (other windows: type and title).
-    ''' </summary>
-    Private Shared Function Answering(action As Action, fileName As String) As List(Of String)
-        Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-        Dim messages As New List(Of String), clicked As Boolean
-        Using timer As New Timer With {.Interval = 100}
-            AddHandler timer.Tick,
-                Sub()
-                    For Each dialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible).ToList()
-                        Dim owner As FieldInfo = dialog.GetType().GetField("owner", flags)
-                        Dim fileDialog As FileDialog = If(owner Is Nothing, Nothing, TryCast(owner.GetValue(dialog), FileDialog))
-                        Dim message As FieldInfo = dialog.GetType().GetField("msgbox_text", flags)
-                        If fileDialog Is Nothing OrElse clicked Then
-                            messages.Add(If(message Is Nothing, dialog.GetType().Name & ": " & dialog.Text, CStr(message.GetValue(dialog))))
-                            dialog.Close()
-                        Else
-                            clicked = True
-                            CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(fileDialog), ComboBox).Text = fileName
-                            ' Posted, so a message box the click opens is answered by a later tick.
-                            dialog.BeginInvoke(New Action(AddressOf CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(fileDialog), System.Windows.Forms.Button).PerformClick))
-                        End If
-                    Next
-                End Sub
-            timer.Start()
-            action()
-        End Using
-        Return messages
-    End Function
-
     <Fact>
     Public Sub Open_ShowsTheMetersSettingsAndSwitchesPanels()
-        Connect()
+        Connect(Meter, Link & "-pc")
         Dim form As OptionsForm = Open()
         Assert.Equal({85D, 135D}, {form.SplAlarmNumericUpDown.Value, form.PeakAlarmNumericUpDown.Value})
         Assert.Equal("SLM20240001", form.MeterSerialTextBox.Text)
@@ -123,7 +83,7 @@ Public Class OptionsFormTests
 
     <Fact>
     Public Sub Ok_SavesThePcSettingsAndCloses()
-        Connect()
+        Connect(Meter, Link & "-pc")
         Dim form As OptionsForm = Open()
         form.PcAutoRecordSoundIntervalDateTimePicker.Value = Date.Today.AddSeconds(7)
         form.RecordedSoundGraphYScaleMaxNumericUpDown.Value = 111.5D
@@ -143,7 +103,7 @@ Public Class OptionsFormTests
 
     <Fact>
     Public Sub Apply_SendsOnlyTheChangedGroupsAndTheMeterKeepsThem()
-        Connect()
+        Connect(Meter, Link & "-pc")
         Dim form As OptionsForm = Open()
         form.PeakAlarmNumericUpDown.Value = 128D
         form = Apply(form)
@@ -172,7 +132,7 @@ Public Class OptionsFormTests
 
     <Fact>
     Public Sub DoseRules_ExportAndImportBack_OtherFileRefused()
-        Connect()
+        Connect(Meter, Link & "-pc")
         Dim form As OptionsForm = Open()
         form.DoseRuleComboBox.SelectedIndex = 6
         form.DoseCriterionNumericUpDown.Value = 87D
