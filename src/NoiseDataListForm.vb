@@ -371,6 +371,8 @@ Partial Public Class NoiseDataListForm
     ' The printer dialog appears only until it has been confirmed once. After that, prints reuse
     ' the chosen settings without asking.
     If (EverSetupPrint) OrElse (SetUpPrint()) Then
+      ' A preview or a printer dialog (under Mono) leaves its own controller on the document.
+      NoisePrintDOCs.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController)
       NoisePrintDOCs.Print()
     End If
   End Sub
@@ -381,6 +383,8 @@ Partial Public Class NoiseDataListForm
 
     NoiseDoseReport = GetSelectedNoiseDoseReport()
     Using previewDialog As New PrintPreviewDialog
+      ' Mono's preview puts its own controller only on a document without a status dialog one.
+      NoisePrintDOCs.PrintController = New StandardPrintController
       previewDialog.Document = NoisePrintDOCs
       previewDialog.ShowDialog()
     End Using

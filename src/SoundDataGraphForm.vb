@@ -216,6 +216,8 @@ Public Class SoundDataGraphForm
     Private Sub PrintPreviewToolStripButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintPreviewToolStripButton.Click
         Using PrintPreviewDlg As New PrintPreviewDialog()
             With PrintPreviewDlg
+                ' Mono's preview puts its own controller only on a document without a status dialog one.
+                Me.GraphPrintDOC.PrintController = New StandardPrintController()
                 .Document = Me.GraphPrintDOC
                 .ShowDialog()
             End With
@@ -230,6 +232,8 @@ Public Class SoundDataGraphForm
         ' Show the print dialog before the first print only. If the user cancels, nothing is
         ' printed.
         If (Me.EverSetUpPrint OrElse Me.SetUpPrint()) Then
+            ' A preview or a printer dialog (under Mono) leaves its own controller on the document.
+            Me.GraphPrintDOC.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController())
             Me.GraphPrintDOC.Print()
         End If
     End Sub

@@ -271,7 +271,8 @@ Namespace Mithras.Plots
             Dim xs = Me.Ticks(0, st, If(st >= 604800, ((Me.FirstDayOfWeek + 6) Mod 7) * 86400, 0))
             Dim px = Function(x As Double) CSng(a.Left + (x - v(0)) / (v(1) - v(0)) * a.Width)
             Dim py = Function(y As Double) CSng(a.Bottom - (y - v(2)) / (v(3) - v(2)) * a.Height)
-            Using grid As New Pen(Color.LightGray) With {.DashStyle = DashStyle.Dot}, fmt As New StringFormat()
+            ' NoClip: on a printer Mono places text apart from its layout rectangle's clip, which drops it.
+            Using grid As New Pen(Color.LightGray) With {.DashStyle = DashStyle.Dot}, fmt As New StringFormat(StringFormatFlags.NoClip)
                 fmt.Alignment = StringAlignment.Far
                 fmt.LineAlignment = StringAlignment.Center
                 For Each y In ys

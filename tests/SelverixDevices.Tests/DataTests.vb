@@ -247,17 +247,36 @@ Public Class DataTests
         Assert.Equal(1, cancelled.Count)
         Assert.Equal("Before", Selverix.Devices.My.Settings.UserCompanyName)
 
-        Dim accepted As List(Of String) = Answering(Sub() form.PrintPreviewToolStripButton.PerformClick(),
+        ' From the first preview on, each run of the report notes whether it goes to the preview and
+        ' stops there, so no printer is needed.
+        Dim document As Printing.PrintDocument = Nothing, previewed As New List(Of Boolean)
+        Dim answer As Action(Of Form) =
             Sub(dialog)
                 If TypeOf dialog Is NoiseReportUserForm Then
                     CType(dialog, NoiseReportUserForm).UserCompanyNameTextBox.Text = "Acme"
                     CType(dialog, NoiseReportUserForm).OK_Button.PerformClick()
-                Else
+                ElseIf TypeOf dialog Is PrintPreviewDialog Then
+                    If document Is Nothing Then
+                        document = CType(dialog, PrintPreviewDialog).Document
+                        AddHandler document.BeginPrint,
+                            Sub(sender, e)
+                                previewed.Add(document.PrintController.IsPreview)
+                                e.Cancel = True
+                            End Sub
+                    End If
                     dialog.Close()
+                Else
+                    dialog.AcceptButton.PerformClick()
                 End If
-            End Sub)
+            End Sub
+        Dim accepted As List(Of String) = Answering(Sub() form.PrintPreviewToolStripButton.PerformClick(), answer)
         Assert.Equal("Acme", Selverix.Devices.My.Settings.UserCompanyName)
         Assert.Contains(accepted, Function(s) s.StartsWith("PrintPreviewDialog"))
+        previewed.Clear()
+        For Each button As ToolStripButton In {form.PrintToolStripButton, form.PrintPreviewToolStripButton, form.PrintToolStripButton}
+            Answering(Sub() button.PerformClick(), answer)
+        Next
+        Assert.Equal({False, True, False}, previewed)
         form.Close()
 
         Dim report As String = NoiseDoseDataset.ToReport(list(1), New UserInformation("Acme", "Wearer", "", "", "", "", "", ""), list.MeterConfig.DeviceSerial).Text
