@@ -351,7 +351,7 @@ Namespace Mithras.Controls
         ''' </summary>
         Public Function FormatRange(ByVal measureOnly As Boolean, ByVal e As PrintPageEventArgs, ByVal charFrom As Integer, ByVal charTo As Integer) As Integer
             Dim text = Me.Text.Substring(charFrom, charTo - charFrom), fitted, lines As Integer
-            Using fmt As New StringFormat(StringFormatFlags.LineLimit)
+            Using fmt As New StringFormat(StringFormatFlags.LineLimit Or StringFormatFlags.NoClip)
                 e.Graphics.MeasureString(text, Me.Font, e.MarginBounds.Size, fmt, fitted, lines)
                 If Not measureOnly Then e.Graphics.DrawString(text.Substring(0, fitted), Me.Font, Brushes.Black, e.MarginBounds, fmt)
             End Using
