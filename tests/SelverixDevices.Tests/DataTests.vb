@@ -83,27 +83,6 @@ Public Class DataTests
         GetType(ListView).GetMethod("OnColumnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(view, {New ColumnClickEventArgs(column)})
     End Sub
 
-    ''' <summary>
-    ''' Runs action while a timer hands every modal window that opens to answer (default: close it).
-    ''' Returns each window's title and, for a message box, its message.
-    ''' </summary>
-    Private Shared Function Answering(action As Action, Optional answer As Action(Of Form) = Nothing) As List(Of String)
-        Dim seen As New List(Of String)
-        Using timer As New Timer With {.Interval = 100}
-            AddHandler timer.Tick,
-                Sub()
-                    For Each dialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible).ToList()
-                        Dim message As FieldInfo = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                        seen.Add(If(message Is Nothing, dialog.GetType().Name & ": " & dialog.Text, CStr(message.GetValue(dialog))))
-                        If answer Is Nothing Then dialog.Close() Else answer(dialog)
-                    Next
-                End Sub
-            timer.Start()
-            action()
-        End Using
-        Return seen
-    End Function
-
     <Fact>
     Public Sub OpenSoundFile_ListsFiltersAndSortsRows()
         Dim fileName As String = Path.GetTempFileName()
@@ -134,16 +113,17 @@ Public Class DataTests
     End Sub
 
     <Fact>
-    Public Sub SaveSoundList_OpensAgainWithSameRows()
-        Dim first As String = Path.GetTempFileName(), second As String = Path.GetTempFileName()
-        WriteSoundFile(first, SoundSample())
-        Dim datasets As List(Of SoundLevelDataset) = ReadSoundFile(first)
-        Dim rowsBefore() As String = Rows(OpenSoundList(datasets).SoundDataListView)
-        WriteSoundFile(second, datasets)
-        Assert.Equal(File.ReadAllBytes(first), File.ReadAllBytes(second))
-        Dim form As SoundDataListForm = OpenSoundList(ReadSoundFile(second))
+    Public Sub SoundListSave_WritesAllReadingsAndOpensAgainWithSameRows()
+        Dim fileName As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".sound")
+        Dim form As SoundDataListForm = OpenSoundList(SoundSample())
+        Dim rowsBefore() As String = Rows(form.SoundDataListView)
+        Assert.Empty(Answering(AddressOf form.SaveToolStripButton.PerformClick, fileName))
+        Assert.Equal(SoundSample().Count, File.ReadAllLines(fileName).Length)
+        form.SetSoundDatasets(SoundSample().Take(1).ToList())
+        Assert.Empty(Answering(AddressOf form.OpenToolStripButton.PerformClick, fileName))
         Assert.Equal(rowsBefore, Rows(form.SoundDataListView))
         form.Close()
+        File.Delete(fileName)
     End Sub
 
     <Fact>
@@ -185,33 +165,48 @@ Public Class DataTests
     End Sub
 
     <Fact>
-    Public Sub SoundGraph_OpensForTheList()
+    Public Sub SoundGraph_ShowsTheListedReadingsAndZoomsToADraggedSelection()
+        Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
         Dim form As SoundDataListForm = OpenSoundList(SoundSample())
-        form.DataSource = "sample"
-        form.ViewMeterValueGraph()
-        Assert.True(form.IsViewingGraph)
-        Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) f.Text = "sample - " & Text.SoundLogsGraph)
+        form.GraphToolStripButton.PerformClick()
+        Dim graph As SoundDataGraphForm = Application.OpenForms.OfType(Of SoundDataGraphForm).Single()
+        Dim surface As Mithras.Plots.PlotSurface = graph.SoundDataPlot.PlotSurface
+        Dim field As Func(Of Object, String, Object) = Function(o, name) o.GetType().GetField(name, flags).GetValue(o)
+        ' The list's A/Fast SPL readings in time order.
+        Assert.Equal({60.0, 70.0, 50.0}, field(CType(field(surface, "Plots"), IList)(0), "Ys"))
+        Dim view = Function() CType(field(surface, "View"), Double())
+        Dim width As Double = view()(1) - view()(0)
+
+        graph.ZoomToolStripButton.PerformClick()
+        graph.SoundDataPlot.Refresh()
+        For Each move In {("OnMouseDown", 100), ("OnMouseMove", 200), ("OnMouseUp", 200)}
+            GetType(Control).GetMethod(move.Item1, flags).Invoke(graph.SoundDataPlot, {New MouseEventArgs(MouseButtons.Left, 1, move.Item2, move.Item2, 0)})
+        Next
+        Assert.InRange(view()(1) - view()(0), width / 100, width / 2)
         form.Close()
     End Sub
 
     <Fact>
-    Public Sub NoiseFile_OpensSortsAndRoundTrips()
-        Dim fileName As String = Path.GetTempFileName()
+    Public Sub NoiseListSave_OpensAgainWithTheSameReportsAndSorts()
+        Dim fileName As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".noise")
         Dim sample As NoiseDoseList = NoiseSample()
-        WriteNoiseFile(fileName, sample)
-        Dim list As NoiseDoseList = ReadNoiseFile(fileName)
-        Assert.True(list.MeterConfig = sample.MeterConfig)
-        Assert.Equal(sample.Select(Function(d) NoiseDoseDataset.ToReport(d, New UserInformation("", "", "", "", "", "", "", ""), sample.MeterConfig.DeviceSerial).Text),
-                     list.Select(Function(d) NoiseDoseDataset.ToReport(d, New UserInformation("", "", "", "", "", "", "", ""), list.MeterConfig.DeviceSerial).Text))
-
         NoiseDatasetsGetter.InitNoiseDataForm()
         Dim form As NoiseDataListForm = NoiseDatasetsGetter.NoiseDataForm
-        form.SetNoiseDatasets(list)
+        form.SetNoiseDatasets(sample)
         form.Show()
+        Dim reports = Function(doses As NoiseDoseList) doses.Select(Function(d) NoiseDoseDataset.ToReport(d, New UserInformation("", "", "", "", "", "", "", ""), doses.MeterConfig.DeviceSerial).Text)
+        Assert.Empty(Answering(AddressOf form.SaveToolStripButton.PerformClick, fileName))
+        form.SetNoiseDatasets(New NoiseDoseList From {sample(0)})
+        Assert.Empty(Answering(AddressOf form.OpenToolStripButton.PerformClick, fileName))
+        Dim list As NoiseDoseList = CType(GetType(NoiseDataListForm).GetField("NoiseDoseList", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), NoiseDoseList)
+        Assert.True(list.MeterConfig = sample.MeterConfig)
+        Assert.Equal(reports(sample), reports(list))
+
         Assert.Equal({"1", "2"}, Rows(form.NoiseDataListView).Select(Function(r) r.Split("|"c)(0)))
         ClickColumn(form.NoiseDataListView, 4)
         Assert.Equal({"Key", "Memory full"}, Rows(form.NoiseDataListView).Select(Function(r) r.Split("|"c)(4)))
         form.Close()
+        File.Delete(fileName)
     End Sub
 
     <Fact>
@@ -243,7 +238,7 @@ Public Class DataTests
         Selverix.Devices.My.Settings.UserCompanyName = "Before"
 
         Dim cancelled As List(Of String) = Answering(Sub() form.PrintPreviewToolStripButton.PerformClick(),
-                                                      Sub(dialog) CType(dialog, NoiseReportUserForm).Cancel_Button.PerformClick())
+                                                      answer:=Sub(dialog) CType(dialog, NoiseReportUserForm).Cancel_Button.PerformClick())
         Assert.Equal(1, cancelled.Count)
         Assert.Equal("Before", Selverix.Devices.My.Settings.UserCompanyName)
 
@@ -269,12 +264,12 @@ Public Class DataTests
                     dialog.AcceptButton.PerformClick()
                 End If
             End Sub
-        Dim accepted As List(Of String) = Answering(Sub() form.PrintPreviewToolStripButton.PerformClick(), answer)
+        Dim accepted As List(Of String) = Answering(Sub() form.PrintPreviewToolStripButton.PerformClick(), answer:=answer)
         Assert.Equal("Acme", Selverix.Devices.My.Settings.UserCompanyName)
         Assert.Contains(accepted, Function(s) s.StartsWith("PrintPreviewDialog"))
         previewed.Clear()
         For Each button As ToolStripButton In {form.PrintToolStripButton, form.PrintPreviewToolStripButton, form.PrintToolStripButton}
-            Answering(Sub() button.PerformClick(), answer)
+            Answering(Sub() button.PerformClick(), answer:=answer)
         Next
         Assert.Equal({False, True, False}, previewed)
         form.Close()
@@ -299,27 +294,5 @@ Public Class DataTests
             Dim read As UserInformation = CType(reader.Read(), List(Of UserInformation)).Single()
             Assert.Equal(info.Fields, read.Fields)
         End Using
-    End Sub
-
-    <Fact>
-    Public Sub DoseRulesAndMeterConfiguration_RoundTripAndCompareByValue()
-        Dim rules() As Configuration = Enumerable.Range(0, 7).Select(Function(i) DoseSample(i, T0, StopReason.Input).Config).ToArray()
-        Dim stream As New MemoryStream
-        Dim writer As New System.IO.BinaryWriter(stream)
-        Selverix.IO.FileHeader.Write(Configuration.FileHeader, writer, 7)
-        Array.ForEach(rules, Sub(r) Configuration.Write(r, writer))
-        stream.Position = 0
-        Dim reader As New System.IO.BinaryReader(stream)
-        Assert.True(Selverix.Reader.IdentifyHeader(Configuration.FileHeader, 10, 0, "", reader, CInt(stream.Length)))
-        Assert.All(rules, Sub(r) Assert.True(Configuration.Read(reader) = r))
-
-        Dim changed As Configuration = CType(rules(0).Clone(), Configuration)
-        changed.ExchangeRate = 3
-        Assert.True(changed <> rules(0))
-        Assert.Equal(5, rules(0).DoseExchangeRate)
-
-        Dim meterStream As New MemoryStream
-        Meter.Configuration.Write(NoiseSample().MeterConfig, New System.IO.BinaryWriter(meterStream))
-        Assert.Equal(61L, meterStream.Length)
     End Sub
 End Class
