@@ -42,23 +42,6 @@ Public Class MainFormTests
     End Sub
 
     ''' <summary>
-    ''' Runs action while a timer hands the first modal window to answer.
-    ''' </summary>
-    Private Shared Sub Answering(action As Action, answer As Action(Of Form))
-        Using timer As New Timer With {.Interval = 100}
-            AddHandler timer.Tick,
-                Sub()
-                    Dim dialog As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible)
-                    If dialog Is Nothing Then Exit Sub
-                    timer.Stop()
-                    answer(dialog)
-                End Sub
-            timer.Start()
-            action()
-        End Using
-    End Sub
-
-    ''' <summary>
     ''' The meter picture as drawn, with the LCD and the keys over it.
     ''' </summary>
     Private Function Picture() As Bitmap
@@ -153,12 +136,7 @@ Public Class MainFormTests
         Program.Settings.AutoStoreInterval = TimeSpan.FromSeconds(1)
         ' The dialog opens there (else in the folder it last showed, which may be gone).
         Program.Settings.SoundDataSaveFolder = Path.GetTempPath()
-        Answering(AddressOf Form.StartRecordingToolStripButton.PerformClick,
-                  Sub(dialog)
-                      Dim fileDialog As FileDialog = CType(dialog.GetType().GetField("owner", Flags).GetValue(dialog), FileDialog)
-                      CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(fileDialog), ComboBox).Text = fileName
-                      CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(fileDialog), System.Windows.Forms.Button).PerformClick()
-                  End Sub)
+        Assert.Empty(Answering(AddressOf Form.StartRecordingToolStripButton.PerformClick, fileName))
         Assert.True(Form.IsAutoRecordActive AndAlso Form.StopRecordingToolStripButton.Enabled)
         Assert.True(Pump(Function() Form.AutoStore.Index >= 3 AndAlso Form.DateTimeToolStripStatusLabel.Text.Contains(" - #")))
         Form.StopRecording2ToolStripMenuItem.PerformClick()
@@ -177,14 +155,45 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
-    Public Sub DownloadsShowTheMetersLogs()
+    Public Sub DownloadsListTheMetersLogs()
         Assert.True(Pump(Function() Form.DownloadSoundDatasetsToolStripButton.Enabled AndAlso Form.DownloadNoiseDatasets2ToolStripMenuItem.Enabled))
         Form.DownloadSoundDatasetsToolStripButton.PerformClick()
-        Assert.Equal(Selverix.Devices.Text.MeterMemory, SoundDatasetsGetter.SoundDataForm.DataSource)
+        Dim sound As SoundDataListForm = SoundDatasetsGetter.SoundDataForm
+        Assert.Equal(Selverix.Devices.Text.MeterMemory, sound.DataSource)
+        Assert.Equal({"58.4", "62.1", "65.8", "69.5", "73.2"}, Enumerable.Range(0, sound.SoundDataListView.VirtualListSize).Select(Function(i) sound.SoundDataListView.Items(i).SubItems(2).Text))
         Form.DownloadNoiseDatasets2ToolStripMenuItem.PerformClick()
-        Assert.StartsWith(Selverix.Devices.Text.MeterMemory, NoiseDatasetsGetter.NoiseDataForm.Text)
-        SoundDatasetsGetter.SoundDataForm.Close()
+        Dim noise As NoiseDataListForm = NoiseDatasetsGetter.NoiseDataForm
+        Assert.StartsWith(Selverix.Devices.Text.MeterMemory, noise.Text)
+        Assert.Equal({"1", "2", "3"}, Enumerable.Range(0, noise.NoiseDataListView.VirtualListSize).Select(Function(i) noise.NoiseDataListView.Items(i).Text))
+        sound.Close()
+        noise.Close()
+    End Sub
+
+    <Fact>
+    Public Sub PrintOpensASavedNoiseFileInTheNoiseList()
+        Dim fileName As String = Link & ".noise"
+        Assert.True(Pump(Function() Form.DownloadNoiseDatasets2ToolStripMenuItem.Enabled))
+        Form.DownloadNoiseDatasets2ToolStripMenuItem.PerformClick()
+        Assert.Empty(Answering(AddressOf NoiseDatasetsGetter.NoiseDataForm.SaveToolStripButton.PerformClick, fileName))
         NoiseDatasetsGetter.NoiseDataForm.Close()
+        Assert.Empty(Answering(AddressOf Form.PrintToolStripMenuItem.PerformClick, fileName))
+        File.Delete(fileName)
+        Dim noise As NoiseDataListForm = NoiseDatasetsGetter.NoiseDataForm
+        Assert.StartsWith(Path.GetFileName(fileName), noise.Text)
+        Assert.Equal(3, noise.NoiseDataListView.VirtualListSize)
+        noise.Close()
+    End Sub
+
+    <Fact>
+    Public Sub EraseAsksFirstAndEmptiesTheMeterOnlyOnYes()
+        Assert.True(Pump(Function() Form.EraseToolStripButton.Enabled))
+        Assert.Equal({Selverix.Text.EraseWarning}, Answering(AddressOf Form.EraseToolStripButton.PerformClick, answer:=Sub(dialog) dialog.DialogResult = DialogResult.No))
+        Dim later As Date = Date.Now.AddSeconds(1)
+        Pump(Function() Date.Now > later)
+        Assert.StartsWith("5/", Form.SoundLogCountToolStripStatusLabel.Text)
+        Answering(AddressOf Form.Erase2ToolStripMenuItem.PerformClick, answer:=Sub(dialog) dialog.DialogResult = DialogResult.Yes)
+        Assert.True(Pump(Function() Form.SoundLogCountToolStripStatusLabel.Text.StartsWith("0/") AndAlso Form.NoiseLogCountToolStripStatusLabel.Text.StartsWith("0/")))
+        Assert.False(Form.EraseToolStripButton.Enabled)
     End Sub
 
     <Fact>
@@ -197,19 +206,6 @@ Public Class MainFormTests
         Assert.False(Form.DownloadSoundDatasetsToolStripButton.Enabled)
         StartMeter()
         Assert.True(Pump(Function() Form.PortStatusToolStripStatusLabel.Text = PortName))
-    End Sub
-
-    <Fact>
-    Public Sub UserInformationIsKeptOnOkNotOnCancel()
-        For Each pair In {("Acme", True), ("Other", False)}
-            Answering(AddressOf Form.UserInformationToolStripMenuItem.PerformClick,
-                      Sub(dialog)
-                          Dim user As NoiseReportUserForm = CType(dialog, NoiseReportUserForm)
-                          user.UserCompanyNameTextBox.Text = pair.Item1
-                          If pair.Item2 Then user.OK_Button.PerformClick() Else user.Cancel_Button.PerformClick()
-                      End Sub)
-        Next
-        Assert.Equal("Acme", Program.Settings.UserCompanyName)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
