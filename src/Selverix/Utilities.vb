@@ -30,6 +30,29 @@ Namespace Global.Selverix.Utilities
             Me.Widths = widths
             Me.DisplayOrder = displayOrder
             Me.Visible = visible
+            AddHandler listView.HandleCreated, AddressOf Me.ListView_HandleCreated
+        End Sub
+
+        ''' <summary>
+        ''' Mono sizes an automatic (negative) width from the first row and fails on a virtual list with
+        ''' none. A list that gets its handle with no row shows those columns at Mono's header size (the
+        ''' header text and 15 pixels) until its first row is fetched, which gives back the saved widths.
+        ''' </summary>
+        Private Sub ListView_HandleCreated(sender As Object, e As EventArgs)
+            If Me.ListView.VirtualListSize > 0 Then Return
+            Me.ListView.BeginUpdate()
+            For Each column As ColumnHeader In Me.ListView.Columns
+                If column.Width < 0 Then column.Width = TextRenderer.MeasureText(column.Text, Me.ListView.Font, Size.Empty, TextFormatFlags.NoPadding).Width + 15
+            Next
+            Me.ListView.EndUpdate()
+            AddHandler Me.ListView.RetrieveVirtualItem, AddressOf Me.ListView_FirstRowRetrieved
+        End Sub
+
+        Private Sub ListView_FirstRowRetrieved(sender As Object, e As RetrieveVirtualItemEventArgs)
+            RemoveHandler Me.ListView.RetrieveVirtualItem, AddressOf Me.ListView_FirstRowRetrieved
+            For Each column As ColumnHeader In Me.ListView.Columns
+                column.Width = If(CBool(Me.Visible(CInt(column.Tag))), CInt(Me.Widths(CInt(column.Tag))), 0)
+            Next
         End Sub
 
         ''' <summary>

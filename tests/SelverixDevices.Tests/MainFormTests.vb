@@ -59,6 +59,17 @@ Public Class MainFormTests
     End Sub
 
     ''' <summary>
+    ''' Answers a file dialog with fileName.
+    ''' </summary>
+    Private Shared Function Choosing(fileName As String) As Action(Of Form)
+        Return Sub(dialog)
+                   Dim fileDialog As FileDialog = CType(dialog.GetType().GetField("owner", Flags).GetValue(dialog), FileDialog)
+                   CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(fileDialog), ComboBox).Text = fileName
+                   CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(fileDialog), System.Windows.Forms.Button).PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>
     ''' The meter picture as drawn, with the LCD and the keys over it.
     ''' </summary>
     Private Function Picture() As Bitmap
@@ -136,12 +147,7 @@ Public Class MainFormTests
         Program.Settings.AutoStoreInterval = TimeSpan.FromSeconds(1)
         ' The dialog opens there (else in the folder it last showed, which may be gone).
         Program.Settings.SoundDataSaveFolder = Path.GetTempPath()
-        Answering(AddressOf Form.StartRecordingToolStripButton.PerformClick,
-                  Sub(dialog)
-                      Dim fileDialog As FileDialog = CType(dialog.GetType().GetField("owner", Flags).GetValue(dialog), FileDialog)
-                      CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(fileDialog), ComboBox).Text = fileName
-                      CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(fileDialog), System.Windows.Forms.Button).PerformClick()
-                  End Sub)
+        Answering(AddressOf Form.StartRecordingToolStripButton.PerformClick, Choosing(fileName))
         Assert.True(Form.IsAutoRecordActive AndAlso Form.StopRecordingToolStripButton.Enabled)
         Assert.True(Pump(Function() Form.AutoStore.Index >= 3 AndAlso Form.DateTimeToolStripStatusLabel.Text.Contains(" - #")))
         Form.StopRecording2ToolStripMenuItem.PerformClick()
@@ -157,6 +163,29 @@ Public Class MainFormTests
         Assert.Equal(count, datasets.Count)
         Assert.All(datasets.Skip(1).Zip(datasets, Function(d, previous) d.DateTime - previous.DateTime), Sub(gap) Assert.True(gap >= TimeSpan.FromSeconds(1)))
         Assert.True(Form.StartRecordingToolStripMenuItem.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub OpeningAnAllCFileListsNoRowUntilCIsChosen()
+        Dim fileName As String = Link & ".sound"
+        Using writer As New StreamWriter(fileName)
+            Call New SoundLevelDataset(60.0, MeasureRange.Db30To130, RecordKind.Overall, TimeWeight.Fast, FrequencyWeight.C, Date.Now).Write(writer)
+        End Using
+        Program.Settings.SoundDataSaveFolder = Path.GetTempPath()
+        ' An exception that reaches the window's message handling ends the program.
+        Dim faults As New List(Of Exception)
+        Dim fault As Threading.ThreadExceptionEventHandler = Sub(sender, e) faults.Add(e.Exception)
+        AddHandler Application.ThreadException, fault
+        Answering(AddressOf Form.OpenToolStripMenuItem.PerformClick, Choosing(fileName))
+        RemoveHandler Application.ThreadException, fault
+        File.Delete(fileName)
+        Assert.Empty(faults)
+        Dim list As SoundDataListForm = SoundDatasetsGetter.SoundDataForm
+        Assert.Equal(Path.GetFileName(fileName) & " - " & Selverix.Devices.Text.SoundDataFormTitle, list.Text)
+        Assert.Equal(0, list.SoundDataListView.VirtualListSize)
+        list.FrequencyWeightComboBox.SelectedIndex = FrequencyWeight.C
+        Assert.Equal("60.0", list.SoundDataListView.Items(0).SubItems(2).Text)
+        list.Close()
     End Sub
 
     <Fact>
