@@ -155,6 +155,29 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub OpeningAnAllCFileListsNoRowUntilCIsChosen()
+        Dim fileName As String = Link & ".sound"
+        Using writer As New StreamWriter(fileName)
+            Call New SoundLevelDataset(60.0, MeasureRange.Db30To130, RecordKind.Overall, TimeWeight.Fast, FrequencyWeight.C, Date.Now).Write(writer)
+        End Using
+        Program.Settings.SoundDataSaveFolder = Path.GetTempPath()
+        ' An exception that reaches the window's message handling ends the program.
+        Dim faults As New List(Of Exception)
+        Dim fault As Threading.ThreadExceptionEventHandler = Sub(sender, e) faults.Add(e.Exception)
+        AddHandler Application.ThreadException, fault
+        Assert.Empty(Answering(AddressOf Form.OpenToolStripMenuItem.PerformClick, fileName))
+        RemoveHandler Application.ThreadException, fault
+        File.Delete(fileName)
+        Assert.Empty(faults)
+        Dim list As SoundDataListForm = SoundDatasetsGetter.SoundDataForm
+        Assert.Equal(Path.GetFileName(fileName) & " - " & Selverix.Devices.Text.SoundDataFormTitle, list.Text)
+        Assert.Equal(0, list.SoundDataListView.VirtualListSize)
+        list.FrequencyWeightComboBox.SelectedIndex = FrequencyWeight.C
+        Assert.Equal("60.0", list.SoundDataListView.Items(0).SubItems(2).Text)
+        list.Close()
+    End Sub
+
+    <Fact>
     Public Sub DownloadsListTheMetersLogs()
         Assert.True(Pump(Function() Form.DownloadSoundDatasetsToolStripButton.Enabled AndAlso Form.DownloadNoiseDatasets2ToolStripMenuItem.Enabled))
         Form.DownloadSoundDatasetsToolStripButton.PerformClick()
