@@ -131,7 +131,7 @@ Public Class OptionsFormTests
     End Sub
 
     <Fact>
-    Public Sub DoseRules_ExportAndImportBack_OtherFileRefused()
+    Public Sub DoseRules_ExportAndImportBack_OtherFileOrBadRuleRefused()
         Connect(Meter, Link & "-pc")
         Dim form As OptionsForm = Open()
         form.DoseRuleComboBox.SelectedIndex = 6
