@@ -51,7 +51,7 @@ Namespace Global.Selverix.Utilities
         Private Sub ListView_FirstRowRetrieved(sender As Object, e As RetrieveVirtualItemEventArgs)
             RemoveHandler Me.ListView.RetrieveVirtualItem, AddressOf Me.ListView_FirstRowRetrieved
             For Each column As ColumnHeader In Me.ListView.Columns
-                column.Width = If(CBool(Me.Visible(CInt(column.Tag))), CInt(Me.Widths(CInt(column.Tag))), 0)
+                column.Width = Me.SavedWidth(CInt(column.Tag))
             Next
         End Sub
 
@@ -63,7 +63,7 @@ Namespace Global.Selverix.Utilities
             Me.ListView.BeginUpdate()
             Me.ListView.Columns.Clear()
             For i As Integer = 0 To Me.Names.Length - 1
-                Me.ListView.Columns.Add(New ColumnHeader With {.Tag = i, .Width = If(CBool(Me.Visible(i)), CInt(Me.Widths(i)), 0)})
+                Me.ListView.Columns.Add(New ColumnHeader With {.Tag = i, .Width = Me.SavedWidth(i)})
             Next
             ' Placing the columns by increasing display position leaves the earlier ones in place.
             For position As Integer = 0 To Me.Names.Length - 1
@@ -72,6 +72,13 @@ Namespace Global.Selverix.Utilities
             Me.MakeListColumnNames(sortColumn, sortOrder)
             Me.ListView.EndUpdate()
         End Sub
+
+        ''' <summary>
+        ''' The saved width of the column for names(index); a hidden column gets 0.
+        ''' </summary>
+        Private Function SavedWidth(index As Integer) As Integer
+            Return If(CBool(Me.Visible(index)), CInt(Me.Widths(index)), 0)
+        End Function
 
         ''' <summary>
         ''' The sort column's header gets ▲ for ascending or ▼ for descending.
