@@ -74,7 +74,9 @@ Namespace Global.Selverix.Communication
   ''' One serial line to a device. A reader thread does blocking reads (SerialPort.DataReceived is
   ''' not raised under Mono), takes frames off the line and hands them to Receive; events are raised
   ''' on that thread. The line counts as lost when a read fails or ends, or when a request stays
-  ''' unanswered longer than ResponseTimeout: the port is closed and Offline is raised.
+  ''' unanswered longer than ResponseTimeout: Offline is raised. Only the reader closes the port,
+  ''' once it has stopped reading: under Mono a closed descriptor goes to the next file opened, and
+  ''' a read still pending on another thread would take that file's bytes.
   ''' </summary>
   Public MustInherit Class Protocol
     Private Shared ReadOnly ResponseTimeout As TimeSpan = TimeSpan.FromSeconds(2)
@@ -134,7 +136,7 @@ Namespace Global.Selverix.Communication
     End Function
 
     ''' <summary>
-    ''' Closes the port; raises Offline if the line was online.
+    ''' Takes the port from the reader, which closes it; raises Offline if the line was online.
     ''' </summary>
     Public Sub Close()
       Drop(Port)
@@ -196,6 +198,12 @@ Namespace Global.Selverix.Communication
         If IsLate() Then Exit Do
       Loop
       Drop(line)
+      Try
+        SyncLock line
+          line.Close()
+        End SyncLock
+      Catch ex As Exception
+      End Try
     End Sub
 
     Private Function IsLate() As Boolean
@@ -213,10 +221,6 @@ Namespace Global.Selverix.Communication
         wasOnline = IsOnline
         _CommunicationStatus = CommunicationStatus.Offline
       End SyncLock
-      Try
-        line.Close()
-      Catch ex As Exception
-      End Try
       If wasOnline Then RaiseEvent Offline(Me, EventArgs.Empty)
     End Sub
   End Class

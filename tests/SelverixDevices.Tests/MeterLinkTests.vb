@@ -48,6 +48,24 @@ Public Class MeterLinkTests
         Assert.False(Meter.IsOnline)
     End Sub
 
+    <Fact>
+    Public Sub ClosingTheLinkLeavesTheNextFileOpenedWhole()
+        ' Under Mono the next file opened gets a closed line's descriptor: a read still pending on the
+        ' line must not take that file's bytes when the meter's next live report wakes it.
+        Dim fileName As String = Link & ".bin"
+        File.WriteAllBytes(fileName, New Byte(9999) {})
+        For round As Integer = 1 To 3
+            Connect(Meter, PortName)
+            Meter.Protocol.Close()
+            Using stream As FileStream = File.OpenRead(fileName), rest As New MemoryStream
+                Threading.Thread.Sleep(1000)
+                stream.CopyTo(rest)
+                Assert.Equal(10000, rest.Length)
+            End Using
+        Next
+        File.Delete(fileName)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Meter.Dispose()
         StopMeter({MeterStandIn, Line}, PortName, Link & "-meter")
