@@ -73,7 +73,7 @@ Partial Public Class LeqSelCalculatorForm
         Dim lastDateTime As DateTime
         GetSelectedPeriodOfTime(firstDateTime, lastDateTime)
 
-        If SoundDataForm.SoundDataListView.Items.Count > 2 Then
+        If SoundDataForm.SoundDataListView.Items.Count >= 2 Then
             With FirstDateDateTimePicker
                 ' The limits are set before Value because a Value outside MinDate..MaxDate throws.
                 .MinDate = firstDateTime

@@ -924,7 +924,7 @@ Partial Public Class MainForm
     Private Sub EraseToolStripButton_Click(sender As Object, e As EventArgs) Handles EraseToolStripMenuItem.Click, _
                                                                                     EraseToolStripButton.Click, _
                                                                                     Erase2ToolStripMenuItem.Click
-        Dim MyMessageBoxStyle As MsgBoxStyle = MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question
+        Dim MyMessageBoxStyle As MsgBoxStyle = MsgBoxStyle.YesNo Or MsgBoxStyle.Critical
         ' Nothing is sent unless the user answers Yes.
         If MsgBox(Selverix.Text.EraseWarning, MyMessageBoxStyle, Selverix.Text.Erase) = MsgBoxResult.Yes Then
             Me.Meter.Protocol.SendRequest(New Selverix.Devices.Communication.Requests.Request(Selverix.Devices.Communication.RequestCommand.EraseMeterData))

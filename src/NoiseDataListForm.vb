@@ -367,6 +367,7 @@ Partial Public Class NoiseDataListForm
     ' A cancelled details dialog stops here, so nothing is printed.
     If (Not GetUserInformation(Me)) Then Exit Sub
 
+    If (NoiseDoseReport IsNot Nothing) Then NoiseDoseReport.Dispose()
     NoiseDoseReport = GetSelectedNoiseDoseReport()
     ' The printer dialog appears only until it has been confirmed once. After that, prints reuse
     ' the chosen settings without asking.
@@ -381,6 +382,7 @@ Partial Public Class NoiseDataListForm
    PrintPreviewToolStripButton.Click
     If (Not GetUserInformation(Me)) Then Exit Sub
 
+    If (NoiseDoseReport IsNot Nothing) Then NoiseDoseReport.Dispose()
     NoiseDoseReport = GetSelectedNoiseDoseReport()
     Using previewDialog As New PrintPreviewDialog
       ' Mono's preview puts its own controller only on a document without a status dialog one.
@@ -439,7 +441,7 @@ Partial Public Class NoiseDataListForm
         Next
 
       Catch ex As Exception
-        MsgBox(Selverix.Devices.Text.SaveNoiseDatasetsFile, MsgBoxStyle.Critical, Selverix.Text.GetWriteFileErrorMessage(Selverix.Text.WriteFileError, ex))
+        MsgBox(Selverix.Text.GetWriteFileErrorMessage(Selverix.Text.WriteFileError, ex), MsgBoxStyle.Critical, Selverix.Devices.Text.SaveNoiseDatasetsFile)
 
       Finally
         If (stream IsNot Nothing) Then stream.Dispose()

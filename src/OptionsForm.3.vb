@@ -333,11 +333,8 @@ Partial Public Class OptionsForm
     Private Sub OffsetNumericUpDown_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OffsetNumericUpDown.ValueChanged
         If IsOnline AndAlso Status = MyStatus.Normal Then
             If OffsetRangeComboBox.SelectedIndex >= 0 AndAlso OffsetFrequencyWeightComboBox.SelectedIndex >= 0 Then
-                ' The entered offset is written to all three ranges for the selected frequency
-                ' weight, so the range selection does not narrow the edit.
-                For range As Integer = 0 To 2
-                    NowOffset(range, OffsetFrequencyWeightComboBox.SelectedIndex) = OffsetNumericUpDown.Value
-                Next
+                ' The entered offset is written to the selected range and frequency weight only.
+                NowOffset(OffsetRangeComboBox.SelectedIndex, OffsetFrequencyWeightComboBox.SelectedIndex) = OffsetNumericUpDown.Value
             End If
         End If
         ApplyButton.Enabled = IsChanged()

@@ -173,13 +173,14 @@ Public Class SoundDataGraphForm
                     Me.RealtimeSoundDatasets.Clear()
                 End If
                 Me.RealtimeSoundDatasets.Add(Me.NewRealtimeSoundDataset)
-                Me.LastValidSoundDataset = Me.NewRealtimeSoundDataset
+                Me.LastValidSoundDataset = CType(Me.NewRealtimeSoundDataset.Clone(), SoundLevelDataset)
             Else
                 Me.RealtimeSoundDatasets.Add(Me.NewRealtimeSoundDataset)
-                Me.LastValidSoundDataset = Me.NewRealtimeSoundDataset
+                Me.LastValidSoundDataset = CType(Me.NewRealtimeSoundDataset.Clone(), SoundLevelDataset)
             End If
-            ' Mark the reading as used so the next tick doesn't add it again. Only the latest
-            ' reading between ticks is kept; earlier ones are overwritten.
+            ' Mark the reading as used so the next tick doesn't add it again; LastValidSoundDataset
+            ' holds a copy, which stays useful. Only the latest reading between ticks is kept;
+            ' earlier ones are overwritten.
             .ToUseless()
         End With
         Dim maxdatetime As Date

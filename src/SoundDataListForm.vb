@@ -481,7 +481,7 @@ Public Class SoundDataListForm
         ' exists. Rebuilding the list waits until initialization has finished.
         If Me.IsInitialized Then
             Me.SelectedSoundListItems = Me.GetSelectedSoundDataListItem
-            Me.SelectSoundDataList(Me.RecordKind, Me.TimeWeight, Me.FrequencyWeight)
+            Me.SortSoundDataList()
         End If
 
         inRecursive = False

@@ -101,6 +101,10 @@ Public Class DataTests
 
         form.TimeWeightComboBox.SelectedIndex = TimeWeight.Slow
         Assert.Equal({"80.0"}, Rows(view).Select(Function(r) r.Split("|"c)(2)))
+        ' Filtered again, the rows keep the sort shown in the header.
+        form.TimeWeightComboBox.SelectedIndex = TimeWeight.Fast
+        Assert.Equal({"70.0", "60.0", "50.0"}, Rows(view).Select(Function(r) r.Split("|"c)(2)))
+        form.TimeWeightComboBox.SelectedIndex = TimeWeight.Slow
         ' Peak readings carry time weight 0; the C weighting shows the "OL" reading.
         form.ModeComboBox.SelectedIndex = RecordKind.Peak
         form.FrequencyWeightComboBox.SelectedIndex = FrequencyWeight.C

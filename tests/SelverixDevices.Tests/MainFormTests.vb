@@ -90,6 +90,14 @@ Public Class MainFormTests
         Form.ViewNoiseChartToolStripMenuItem.PerformClick()
         Dim noiseChart As NoiseDataGraphForm = CType(GetType(MainForm).GetField("RealtimeNoiseGraphForm", Flags).GetValue(Form), NoiseDataGraphForm)
         Assert.True(Pump(Function() blue(Form.RealtimeSoundGraphForm) AndAlso blue(noiseChart)))
+        ' SET on the meter turns its frequency weight from A to C: the sound chart starts again
+        ' from the first C reading, as A and C readings can't share one line.
+        Dim readings As List(Of SoundLevelDataset) = CType(GetType(SoundDataGraphForm).GetField("RealtimeSoundDatasets", Flags).GetValue(Form.RealtimeSoundGraphForm), List(Of SoundLevelDataset))
+        For Each keys As Byte In {2, 0}
+            Form.Meter.Protocol.SendRequest(New Selverix.Devices.Communication.Requests.SendKeyStatusRequest({keys, 0}))
+        Next
+        Assert.True(Pump(Function() readings.Count > 0 AndAlso readings.Last().FrequencyWeight = FrequencyWeight.C))
+        Assert.All(readings, Sub(reading) Assert.Equal(FrequencyWeight.C, reading.FrequencyWeight))
 
         Form.ViewSoundChartToolStripMenuItem.PerformClick()
         Assert.Null(Form.RealtimeSoundGraphForm)

@@ -84,6 +84,7 @@ Public Class OptionsFormTests
     <Fact>
     Public Sub Ok_SavesThePcSettingsAndCloses()
         Connect(Meter, Link & "-pc")
+        Program.Settings.RecordedSoundGraphColor = Color.Red
         Dim form As OptionsForm = Open()
         form.PcAutoRecordSoundIntervalDateTimePicker.Value = Date.Today.AddSeconds(7)
         form.RecordedSoundGraphYScaleMaxNumericUpDown.Value = 111.5D
@@ -91,6 +92,7 @@ Public Class OptionsFormTests
         Assert.True(Pump(Function() form.IsDisposed))
         Assert.Equal(TimeSpan.FromSeconds(7), Program.Settings.AutoStoreInterval)
         Assert.Equal(111.5, Program.Settings.RecordedSoundGraphYScaleMax)
+        Assert.Equal(Color.Red, Program.Settings.RecordedSoundGraphColor)
         Assert.Empty(Sent)
         ' Kept over Exit (My.Settings' save, then its load): a setting never changed keeps its default.
         Program.Settings.Save()
@@ -114,6 +116,8 @@ Public Class OptionsFormTests
         form.DoseRuleComboBox.SelectedIndex = 6
         form.DoseCriterionNumericUpDown.Value = 87D
         form.OffsetFrequencyWeightComboBox.SelectedIndex = 1
+        form.OffsetRangeComboBox.SelectedIndex = 2
+        Dim otherRange As Decimal = form.OffsetNumericUpDown.Value
         form.OffsetRangeComboBox.SelectedIndex = 0
         form.OffsetNumericUpDown.Value = 1.5D
         form.MeterAutoLoggingCheckBox.Checked = True
@@ -124,8 +128,11 @@ Public Class OptionsFormTests
         form.DoseRuleComboBox.SelectedIndex = 6
         Assert.Equal(87D, form.DoseCriterionNumericUpDown.Value)
         form.OffsetFrequencyWeightComboBox.SelectedIndex = 1
-        form.OffsetRangeComboBox.SelectedIndex = 2
+        form.OffsetRangeComboBox.SelectedIndex = 0
         Assert.Equal(1.5D, form.OffsetNumericUpDown.Value)
+        ' Only the selected range takes the edit.
+        form.OffsetRangeComboBox.SelectedIndex = 2
+        Assert.Equal(otherRange, form.OffsetNumericUpDown.Value)
         Assert.True(form.MeterAutoLoggingCheckBox.Checked)
         Assert.Equal(Date.Today.AddDays(10), form.MeterDateDateTimePicker.Value.Date)
     End Sub
