@@ -4,7 +4,7 @@ Partial Public Class LeqSelCalculatorForm
 
     Private SoundDataForm As SoundDataListForm
 
-    Private Sub LeqSelForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub LeqSelCalculatorForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Owner must be the SoundDataListForm, because InitialForm reads its selection.
         SoundDataForm = Me.Owner
         InitialForm()
@@ -21,9 +21,9 @@ Partial Public Class LeqSelCalculatorForm
 
     End Sub
 
-    Private Sub ConvertButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CalculateButton.Click
+    Private Sub CalculateButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CalculateButton.Click
 
-        Dim items As SoundLevelDataset() = GetSelectedSoundDatatsets()
+        Dim items As SoundLevelDataset() = GetSelectedSoundDatasets()
 
         ' Check the returned datasets.
         If items Is Nothing Then
@@ -114,7 +114,7 @@ Partial Public Class LeqSelCalculatorForm
     ''' The owner's listed readings from the first to the last chosen date and time, in time
     ''' order; Nothing when there are none.
     ''' </summary>
-    Private Function GetSelectedSoundDatatsets() As SoundLevelDataset()
+    Private Function GetSelectedSoundDatasets() As SoundLevelDataset()
         Dim first As DateTime = FirstDateDateTimePicker.Value.Date + FirstTimeDateTimePicker.Value.TimeOfDay
         Dim last As DateTime = LastDateDateTimePicker.Value.Date + LastTimeDateTimePicker.Value.TimeOfDay
         Dim items As SoundLevelDataset() = (From item In SoundDataForm.GetSelectedSoundDataListItem()
@@ -130,16 +130,15 @@ Partial Public Class LeqSelCalculatorForm
     ''' </summary>
     Private Function GetLEQ(ByVal items As SoundLevelDataset()) As Double
 
-        Dim _leq As Double = 0.0R
+        Dim energySum As Double = 0.0R
 
         For i As Integer = 0 To items.Length() - 1 - 1
-            Dim item As Double = (10.0 ^ (items(i).Value.Value / 10)) * DateDiff(DateInterval.Second, items(i).DateTime, items(i + 1).DateTime)
-            _leq = _leq + item
+            energySum = energySum + (10.0 ^ (items(i).Value.Value / 10)) * DateDiff(DateInterval.Second, items(i).DateTime, items(i + 1).DateTime)
         Next
 
         Dim t As Long = DateDiff(DateInterval.Second, items(0).DateTime, items(items.Length - 1).DateTime)
 
-        Return (10 * Math.Log10(_leq / t))
+        Return (10 * Math.Log10(energySum / t))
     End Function
 
     ''' <summary>

@@ -92,8 +92,8 @@ Partial Public Class MainForm
 #End Region ' Message
 
 #Region "DateTime"
-    Private Sub ShowStatusBAR_DateTime(ByVal DateTime As String)
-        Me.DateTimeToolStripStatusLabel.Text = DateTime
+    Private Sub ShowStatusBAR_DateTime(ByVal text As String)
+        Me.DateTimeToolStripStatusLabel.Text = text
     End Sub
 #End Region ' DateTime
 
@@ -174,8 +174,8 @@ Partial Public Class MainForm
         Me.ViewNoiseChartEnabled = Me.IsOnline
         Me.OptionsEnabled = Me.IsOnline
         Me.UserInformationEnabled = True
-        Me.StartLoggingEnabled = (Me.IsOnline = True) AndAlso (Me.Meter.Information.SLMEnabled = True) AndAlso (Me.IsAutoRecordActive = False)
-        Me.StopLoggingEnabled = (Me.IsAutoRecordActive)
+        Me.StartRecordingEnabled = (Me.IsOnline = True) AndAlso (Me.Meter.Information.SLMEnabled = True) AndAlso (Me.IsAutoRecordActive = False)
+        Me.StopRecordingEnabled = (Me.IsAutoRecordActive)
         Me.DownloadSoundDatasetsEnabled = (Me.IsOnline = True) AndAlso (Me.Meter.Information.SLMEnabled = True) AndAlso (Me.Meter.Information.SlmCount > 0)
         Me.DownloadNoiseDatasetsEnabled = (Me.IsOnline = True) AndAlso (Me.Meter.Information.NdmCount > 0)
         ' Erase needs at least one stored sound or noise log.
@@ -255,7 +255,7 @@ Partial Public Class MainForm
         End Set
     End Property
 
-    Private Property StartLoggingEnabled() As Boolean
+    Private Property StartRecordingEnabled() As Boolean
         Get
             Return Me.StartRecordingToolStripMenuItem.Enabled
         End Get
@@ -266,7 +266,7 @@ Partial Public Class MainForm
         End Set
     End Property
 
-    Private Property StopLoggingEnabled() As Boolean
+    Private Property StopRecordingEnabled() As Boolean
         Get
             Return Me.StopRecordingToolStripMenuItem.Enabled
         End Get
@@ -341,17 +341,17 @@ Partial Public Class MainForm
     ''' shrinks. For example, a 400-pixel panel with a 450-pixel bitmap widens the form by 50.
     ''' </summary>
     Private Sub InitMeterGraphics()
-        Dim MyMeterWidth As Integer = Me.Width
-        Dim MyMeterHeight As Integer = Me.Height
+        Dim MyFormWidth As Integer = Me.Width
+        Dim MyFormHeight As Integer = Me.Height
 
         If Me.ClientPanel.Width < My.Resources.Resources.Meter.Width Then
-            MyMeterWidth += (My.Resources.Resources.Meter.Width - Me.ClientPanel.Width)
+            MyFormWidth += (My.Resources.Resources.Meter.Width - Me.ClientPanel.Width)
         End If
         If Me.ClientPanel.Height < My.Resources.Resources.Meter.Height Then
-            MyMeterHeight += (My.Resources.Resources.Meter.Height - Me.ClientPanel.Height)
+            MyFormHeight += (My.Resources.Resources.Meter.Height - Me.ClientPanel.Height)
         End If
-        If (Me.Width <> MyMeterWidth) OrElse (Me.Height <> MyMeterHeight) Then
-            Me.Size = New Size(MyMeterWidth, MyMeterHeight)
+        If (Me.Width <> MyFormWidth) OrElse (Me.Height <> MyFormHeight) Then
+            Me.Size = New Size(MyFormWidth, MyFormHeight)
         End If
         Dim MyBitmap As Bitmap = My.Resources.Resources.Meter
         MyBitmap.MakeTransparent(TransparentCOLOR_METER)
@@ -428,7 +428,7 @@ Partial Public Class MainForm
             AddHandler Me.Meter.Protocol.ReportNowDataset, AddressOf Me.Protocol_ReceiveReport
             AddHandler Me.Meter.Protocol.ReportDisplayData, AddressOf Me.Protocol_ReceiveReport
             AddHandler Me.Meter.Protocol.ResponseDeviceInformation, AddressOf Me.Protocol_ResponseDeviceInformation
-            AddHandler Me.Meter.Protocol.ResponseNowSoundDataset, AddressOf Me.Protocol_ResponseNowSoundData
+            AddHandler Me.Meter.Protocol.ResponseNowSoundDataset, AddressOf Me.Protocol_ResponseNowSoundDataset
             AddHandler Me.Meter.Protocol.ResponseEraseMeterData, AddressOf Me.Protocol_ResponseEraseMeterData
         End If
     End Sub
@@ -440,7 +440,7 @@ Partial Public Class MainForm
             RemoveHandler Me.Meter.Protocol.ReportNowDataset, AddressOf Me.Protocol_ReceiveReport
             RemoveHandler Me.Meter.Protocol.ReportDisplayData, AddressOf Me.Protocol_ReceiveReport
             RemoveHandler Me.Meter.Protocol.ResponseDeviceInformation, AddressOf Me.Protocol_ResponseDeviceInformation
-            RemoveHandler Me.Meter.Protocol.ResponseNowSoundDataset, AddressOf Me.Protocol_ResponseNowSoundData
+            RemoveHandler Me.Meter.Protocol.ResponseNowSoundDataset, AddressOf Me.Protocol_ResponseNowSoundDataset
             RemoveHandler Me.Meter.Protocol.ResponseEraseMeterData, AddressOf Me.Protocol_ResponseEraseMeterData
         End If
     End Sub
@@ -471,7 +471,7 @@ Partial Public Class MainForm
         MyProtocol.SendRequest(New Selverix.Devices.Communication.Requests.SetQuietModeRequest(Selverix.Devices.Communication.QuietMode.Report))
     End Sub
 #Region "RealTime SoundMeasurement Data"
-    Private Sub Protocol_ResponseNowSoundData(ByVal sender As Object, ByVal e As Selverix.Communication.Responses.ResponseEventArgs)
+    Private Sub Protocol_ResponseNowSoundDataset(ByVal sender As Object, ByVal e As Selverix.Communication.Responses.ResponseEventArgs)
         Mithras.UIThreadHelper.ControlHelper.UIThread(Me, Sub()
                                                               ' The dataset carries the meter's clock.
                                                               Me.ShowMeterDateTime(CType(e.Response, Selverix.Devices.Communication.Responses.NowSoundDatasetResponse).NowSoundDataset.DateTime)
@@ -579,10 +579,9 @@ Partial Public Class MainForm
     End Sub ' MainForm Closing
 
     ''' <summary>
-    ''' Despite the name, this handles ResizeEnd, so it stores the location once a move or resize
-    ''' has finished.
+    ''' Stores the location once a move or resize has finished.
     ''' </summary>
-    Private Sub MainForm_ResizeBegin(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
+    Private Sub MainForm_ResizeEnd(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
         ' Save Location
         My.Settings.MainFormLocation = Me.Location
     End Sub
@@ -695,7 +694,7 @@ Partial Public Class MainForm
 #End Region ' ExitToolStripMenuItem
 
 #Region "View SoundMeasurement Graph"
-    Private Sub ViewSoundGraphToolStripMenuItem_CheckedChanged(ByVal sender As Object,
+    Private Sub ViewSoundChartToolStripMenuItem_CheckedChanged(ByVal sender As Object,
                                                                ByVal e As System.EventArgs
                                                                ) Handles ViewSoundChartToolStripButton.CheckedChanged,
                                                                ViewSoundChartToolStripMenuItem.CheckedChanged,
@@ -771,7 +770,7 @@ Partial Public Class MainForm
 #End Region ' View SoundMeasurement Graph
 
 #Region "View NoiseMeasurement Data"
-    Private Sub ViewNoiseGraphToolStripMenuItem_CheckedChanged(ByVal sender As Object,
+    Private Sub ViewNoiseChartToolStripMenuItem_CheckedChanged(ByVal sender As Object,
                                                                ByVal e As System.EventArgs
                                                                ) Handles ViewNoiseChartToolStripMenuItem.CheckedChanged,
                                                                ViewNoiseChartToolStripButton.CheckedChanged,
@@ -804,17 +803,17 @@ Partial Public Class MainForm
     Private Sub AddHandlerToRealtimeNoiseGraphForm()
         Me.RemoveHandlerFromRealtimeNoiseGraphForm()
         If Me.RealtimeNoiseGraphForm IsNot Nothing Then
-            AddHandler Me.RealtimeNoiseGraphForm.FormClosed, AddressOf Me.MeasuringNoiseGraphForm_Closed
+            AddHandler Me.RealtimeNoiseGraphForm.FormClosed, AddressOf Me.RealtimeNoiseGraphForm_Closed
         End If
     End Sub
 
     Private Sub RemoveHandlerFromRealtimeNoiseGraphForm()
         If Me.RealtimeNoiseGraphForm IsNot Nothing Then
-            RemoveHandler Me.RealtimeNoiseGraphForm.FormClosed, AddressOf Me.MeasuringNoiseGraphForm_Closed
+            RemoveHandler Me.RealtimeNoiseGraphForm.FormClosed, AddressOf Me.RealtimeNoiseGraphForm_Closed
         End If
     End Sub
 
-    Private Sub MeasuringNoiseGraphForm_Closed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub RealtimeNoiseGraphForm_Closed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
         Me.RemoveHandlerFromRealtimeNoiseGraphForm()
         ' The field is Nothing only if the form was already released, and then the menu state
         ' needs no change.
@@ -892,7 +891,7 @@ Partial Public Class MainForm
 #End Region ' Graphic Mode ToggleButton
 
 #Region "Options Form"
-    Private Sub UserInformation2ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UserInformationToolStripMenuItem.Click, _
+    Private Sub UserInformationToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UserInformationToolStripMenuItem.Click, _
                                                                                                   UserInformation2ToolStripMenuItem.Click
         NoiseDataListForm.GetUserInformation(Me)
     End Sub

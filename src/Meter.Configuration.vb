@@ -41,7 +41,7 @@ Partial Public Class Meter
                 writer.Write(.AutoPlay.Enabled)
                 writer.Write((New Integer() {.AutoPlay.Rule, .AutoPlay.Year, .AutoPlay.Month, .AutoPlay.Day, .AutoPlay.Week,
                              .AutoPlay.Hour, .AutoPlay.Minute, .AutoPlay.Second}).Select(Function(v) CByte(v)).ToArray())
-                For Each serial As String In { .DeviceSerial.MeterSerial, .DeviceSerial.MicrophoneSerail, .DeviceSerial.DoseSerial}
+                For Each serial As String In { .DeviceSerial.MeterSerial, .DeviceSerial.MicrophoneSerial, .DeviceSerial.DoseSerial}
                     Dim bytes(SerialSize - 1) As Byte
                     System.Text.Encoding.ASCII.GetBytes(If(serial, ""), 0, Math.Min(SerialSize, If(serial, "").Length), bytes, 0)
                     writer.Write(bytes)
@@ -86,11 +86,11 @@ Partial Public Class Meter
     End Structure
 
     Public Structure DeviceSerial
-        Public MeterSerial, MicrophoneSerail, DoseSerial As String
+        Public MeterSerial, MicrophoneSerial, DoseSerial As String
 
         Public Sub New(meterSerial As String, microphoneSerial As String, doseSerial As String)
             Me.MeterSerial = meterSerial
-            Me.MicrophoneSerail = microphoneSerial
+            Me.MicrophoneSerial = microphoneSerial
             Me.DoseSerial = doseSerial
         End Sub
     End Structure

@@ -277,10 +277,10 @@ Partial Public Class NoiseDataListForm
 #End Region
 
 #Region "Print"
-  Private WithEvents NoisePrintDOCs As New PrintDocument
+  Private WithEvents NoisePrintDocument As New PrintDocument
   Private EverSetupPrint As Boolean
 
-  Private m_nFirstCharOnPage As Integer
+  Private FirstCharOnPage As Integer
   Private NoiseDoseReport As RichTextBoxEx
 
   ''' <summary>
@@ -338,24 +338,24 @@ Partial Public Class NoiseDataListForm
     Return NoiseDoseDataset.ToReport(NoiseDoseList(selectedIdx), userInfo, NoiseDoseList.MeterConfig.DeviceSerial)
   End Function
 
-  Private Sub NoisePrintDOCs_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) _
-  Handles NoisePrintDOCs.BeginPrint
+  Private Sub NoisePrintDocument_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) _
+  Handles NoisePrintDocument.BeginPrint
     ' Each print or preview run starts again from the first character of the report.
-    m_nFirstCharOnPage = 0
+    FirstCharOnPage = 0
   End Sub
 
-  Private Sub NoisePrintDOCs_EndPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) _
-  Handles NoisePrintDOCs.EndPrint
+  Private Sub NoisePrintDocument_EndPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) _
+  Handles NoisePrintDocument.EndPrint
     ' This closes the formatting begun by FormatRange once the last page is done.
     NoiseDoseReport.FormatRangeDone()
   End Sub
 
-  Private Sub NoisePrintDOCs_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) _
-  Handles NoisePrintDOCs.PrintPage
+  Private Sub NoisePrintDocument_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) _
+  Handles NoisePrintDocument.PrintPage
     ' FormatRange returns the first character that did not fit on this page. Pages keep coming
     ' until that index reaches TextLength.
-    m_nFirstCharOnPage = NoiseDoseReport.FormatRange(False, e, m_nFirstCharOnPage, NoiseDoseReport.TextLength)
-    If (m_nFirstCharOnPage < NoiseDoseReport.TextLength) Then
+    FirstCharOnPage = NoiseDoseReport.FormatRange(False, e, FirstCharOnPage, NoiseDoseReport.TextLength)
+    If (FirstCharOnPage < NoiseDoseReport.TextLength) Then
       e.HasMorePages = True
     Else
       e.HasMorePages = False
@@ -373,8 +373,8 @@ Partial Public Class NoiseDataListForm
     ' the chosen settings without asking.
     If (EverSetupPrint) OrElse (SetUpPrint()) Then
       ' A preview or a printer dialog (under Mono) leaves its own controller on the document.
-      NoisePrintDOCs.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController)
-      NoisePrintDOCs.Print()
+      NoisePrintDocument.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController)
+      NoisePrintDocument.Print()
     End If
   End Sub
 
@@ -386,8 +386,8 @@ Partial Public Class NoiseDataListForm
     NoiseDoseReport = GetSelectedNoiseDoseReport()
     Using previewDialog As New PrintPreviewDialog
       ' Mono's preview puts its own controller only on a document without a status dialog one.
-      NoisePrintDOCs.PrintController = New StandardPrintController
-      previewDialog.Document = NoisePrintDOCs
+      NoisePrintDocument.PrintController = New StandardPrintController
+      previewDialog.Document = NoisePrintDocument
       previewDialog.ShowDialog()
     End Using
   End Sub
@@ -399,18 +399,18 @@ Partial Public Class NoiseDataListForm
 
   Private Function SetUpPrint() As Boolean
     Using setupDialog As New PrintDialog
-      setupDialog.Document = NoisePrintDOCs
+      setupDialog.Document = NoisePrintDocument
 
       ' Passing the earlier settings makes the dialog open with the previous choice.
-      If (NoisePrintDOCs.PrinterSettings IsNot Nothing) Then
-        setupDialog.PrinterSettings = NoisePrintDOCs.PrinterSettings
+      If (NoisePrintDocument.PrinterSettings IsNot Nothing) Then
+        setupDialog.PrinterSettings = NoisePrintDocument.PrinterSettings
       End If
 
       Dim result As DialogResult = setupDialog.ShowDialog()
 
       If (result = Windows.Forms.DialogResult.OK) Then
         EverSetupPrint = True
-        NoisePrintDOCs.PrinterSettings = setupDialog.PrinterSettings
+        NoisePrintDocument.PrinterSettings = setupDialog.PrinterSettings
       End If
 
       Return (result = Windows.Forms.DialogResult.OK)

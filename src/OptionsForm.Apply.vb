@@ -199,7 +199,7 @@ Partial Public Class OptionsForm
 #Region "Save"
     Private Sub Apply()
         'PC
-        Dim pcSoundLevelRecord As Boolean = Me.IsPcAutoLoggingChanged
+        Dim pcAutoLoggingChanged As Boolean = Me.IsPcAutoLoggingChanged
         Dim updatePcRealTimeGraph As Boolean = Me.IsRealTimeSoundGraphChanged
         Dim updatePcLogDatasetGraph As Boolean = Me.IsSoundLogGraphChanged
         ' Only the hour, minute and second of the picker are kept and the date part is ignored,
@@ -215,7 +215,7 @@ Partial Public Class OptionsForm
         My.Settings.RecordedSoundGraphYScaleMin = CDbl(Me.RecordedSoundGraphYScaleMinNumericUpDown.Value)
         My.Settings.RecordedSoundGraphYScaleMax = CDbl(Me.RecordedSoundGraphYScaleMaxNumericUpDown.Value)
 
-        If pcSoundLevelRecord AndAlso MainForm.IsAutoRecordActive Then
+        If pcAutoLoggingChanged AndAlso MainForm.IsAutoRecordActive Then
             ' Interval is in whole seconds, e.g. 00:01:30 gives 90; it is only pushed when auto
             ' recording is already running.
             MainForm.AutoStore.Interval = CInt(My.Settings.AutoStoreInterval.TotalSeconds)
@@ -238,7 +238,7 @@ Partial Public Class OptionsForm
         'Meter
         If Me.IsOnline Then
             Me.UpdateMeterSetup()
-        ElseIf Me.IsExitingApp Then
+        ElseIf Me.CloseAfterApply Then
             ' Offline nothing is sent, so OK closes here.
             Me.Close()
         Else

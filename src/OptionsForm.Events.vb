@@ -128,7 +128,7 @@ Partial Public Class OptionsForm
 
     Private Sub OkButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
         ' OK differs from Apply only in setting this flag before the update starts.
-        IsExitingApp = True
+        CloseAfterApply = True
         Apply()
     End Sub
 
@@ -224,7 +224,7 @@ Partial Public Class OptionsForm
     End Sub
 
     Private Sub GetDeviceDateTime()
-        Protocol.SendRequest(New Selverix.Devices.Communication.Requests.Request(RequestCommand.GetDatetime))
+        Protocol.SendRequest(New Selverix.Devices.Communication.Requests.Request(RequestCommand.GetDateTime))
     End Sub
 
     ''' <summary>

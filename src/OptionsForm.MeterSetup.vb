@@ -145,7 +145,7 @@ Partial Public Class OptionsForm
     ''' Writes only the groups the user changed. A changed step sends its request and returns
     ''' itself, then waits for the response handler to call UpdateMeterNext. An unchanged step falls
     ''' out of the Select and recurses into the next step at once. Past the last step, the dialog
-    ''' closes with OK if IsExitingApp is set, otherwise Status returns to Normal.
+    ''' closes with OK if CloseAfterApply is set, otherwise Status returns to Normal.
     ''' </summary>
     Private Function UpdateMeterSetup(ByVal [step] As MeterSetup) As MeterSetup
         Dim meterNow As System.DateTime
@@ -197,7 +197,7 @@ Partial Public Class OptionsForm
                     Return [step]
                 End If
             Case Else
-                If IsExitingApp Then
+                If CloseAfterApply Then
                     DialogResult = Windows.Forms.DialogResult.OK
                     Close()
                 Else
@@ -292,12 +292,12 @@ Partial Public Class OptionsForm
             RemoveHandler Protocol.ResponseGetOffsetSettings, AddressOf Protocol_ResponseGetOffset
 
             UIThread(Me, Sub()
-                             Dim ofsset As Selverix.Devices.Communication.Responses.OffsetPack = e.Response.Data
+                             Dim pack As Selverix.Devices.Communication.Responses.OffsetPack = e.Response.Data
                              NowOffset = New Double(2, 2) {}
 
                              For range As Integer = 0 To 2
                                  For fw As Integer = 0 To 2
-                                     NowOffset(range, fw) = ofsset.Offset(range, fw)
+                                     NowOffset(range, fw) = pack.Offset(range, fw)
                                  Next
                              Next
                              OldOffset = CType(NowOffset.Clone(), Double(,))
@@ -414,7 +414,7 @@ Partial Public Class OptionsForm
 
     ''' <summary>
     ''' With synchronising on, the pickers show the PC clock. With it off, the meter is polled, and
-    ''' no new request is sent while a GetDatetime request is still pending, so requests do not pile
+    ''' no new request is sent while a GetDateTime request is still pending, so requests do not pile
     ''' up.
     ''' </summary>
     Private Sub DateTimeTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateTimeTimer.Tick
@@ -423,8 +423,8 @@ Partial Public Class OptionsForm
                 ' display pc's time to meter date and time settings UI.
                 SetMeterDateTime(Now)
             Else
-                If Not Protocol.IsSendingRequest(Selverix.Devices.Communication.RequestCommand.GetDatetime) Then
-                    Protocol.SendRequest(New Selverix.Devices.Communication.Requests.Request(Selverix.Devices.Communication.RequestCommand.GetDatetime))
+                If Not Protocol.IsSendingRequest(Selverix.Devices.Communication.RequestCommand.GetDateTime) Then
+                    Protocol.SendRequest(New Selverix.Devices.Communication.Requests.Request(Selverix.Devices.Communication.RequestCommand.GetDateTime))
                 End If
             End If
         End If
@@ -448,8 +448,8 @@ Partial Public Class OptionsForm
         If Not SynchronizeWithComputerTimeCheckBox.Checked Then
             ' disable to synchronize.
             ' so get time from meter
-            If Not Protocol.IsSendingRequest(Selverix.Devices.Communication.RequestCommand.GetDatetime) Then
-                Protocol.SendRequest(New Selverix.Devices.Communication.Requests.Request(Selverix.Devices.Communication.RequestCommand.GetDatetime))
+            If Not Protocol.IsSendingRequest(Selverix.Devices.Communication.RequestCommand.GetDateTime) Then
+                Protocol.SendRequest(New Selverix.Devices.Communication.Requests.Request(Selverix.Devices.Communication.RequestCommand.GetDateTime))
             End If
         End If
 
@@ -493,7 +493,7 @@ Partial Public Class OptionsForm
 
 
         MeterSerialTextBox.Text = config.DeviceSerial.MeterSerial
-        MicroPhoneSerialTextBox.Text = config.DeviceSerial.MicrophoneSerail
+        MicroPhoneSerialTextBox.Text = config.DeviceSerial.MicrophoneSerial
         DoseSerialTextBox.Text = config.DeviceSerial.DoseSerial
     End Sub
 
@@ -565,7 +565,7 @@ Partial Public Class OptionsForm
         End If
     End Sub
 
-    Private Sub MeterAutoRecordCheckBox_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MeterAutoLoggingCheckBox.CheckedChanged
+    Private Sub MeterAutoLoggingCheckBox_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MeterAutoLoggingCheckBox.CheckedChanged
         MeterAutoLoggingGroupBox.Enabled = MeterAutoLoggingCheckBox.Checked
     End Sub
 

@@ -27,7 +27,7 @@ Partial Public Class OptionsForm
 		' Exchange rate, peak weighting and running time are matched by value, not by position.
 		' Their lists may hold any subset in any order.
 		DoseExchangeRateComboBox.SelectedValue = config.ExchangeRate
-		DoseFrequencyWeightPeakComboBox.SelectedValue = CInt(config.FrequencyWeightPEAK)
+		DoseFrequencyWeightPeakComboBox.SelectedValue = CInt(config.FrequencyWeightPeak)
 
 		' NumericUpDown.Value throws ArgumentOutOfRangeException when the level lies outside the
 		' control's Minimum to Maximum range.
@@ -218,7 +218,7 @@ Partial Public Class OptionsForm
 	Private Sub DoseFrequencyWeightPeakComboBox_SelectedIndexChanged(ByVal sender As Object, _
 	 ByVal e As EventArgs) Handles DoseFrequencyWeightPeakComboBox.SelectedIndexChanged
 		If IsOnline AndAlso Status = MyStatus.Normal Then
-			NoiseDoseConfiguration(DoseRuleComboBox.SelectedIndex).FrequencyWeightPEAK = _
+			NoiseDoseConfiguration(DoseRuleComboBox.SelectedIndex).FrequencyWeightPeak = _
 			  CType(DoseFrequencyWeightPeakComboBox.SelectedValue, FrequencyWeight)
 		End If
 		ApplyButton.Enabled = IsChanged

@@ -59,7 +59,7 @@ Partial Public Class OptionsForm
     ''' <summary>
     ''' Boolean fields start as False until code sets them.
     ''' </summary>
-    Private IsExitingApp As Boolean
+    Private CloseAfterApply As Boolean
     Private _Status As MyStatus
     Private MeterSetupStep As MeterSetup
 

@@ -133,17 +133,17 @@ Public Class SoundDataGraphForm
         ' Remove first so repeated Begin calls never subscribe the handler twice.
         RemoveHandlerFromProtocol()
         If (Not Protocol Is Nothing) Then
-            AddHandler Me.Protocol.ResponseNowSoundDataset, AddressOf Me.Protocol_ResponseNowSoundData
+            AddHandler Me.Protocol.ResponseNowSoundDataset, AddressOf Me.Protocol_ResponseNowSoundDataset
         End If
     End Sub
 
     Private Sub RemoveHandlerFromProtocol()
         If (Not Protocol Is Nothing) Then
-            RemoveHandler Me.Protocol.ResponseNowSoundDataset, AddressOf Me.Protocol_ResponseNowSoundData
+            RemoveHandler Me.Protocol.ResponseNowSoundDataset, AddressOf Me.Protocol_ResponseNowSoundDataset
         End If
     End Sub
 
-    Private Sub Protocol_ResponseNowSoundData(ByVal sender As Object, ByVal e As Selverix.Communication.Responses.ResponseEventArgs)
+    Private Sub Protocol_ResponseNowSoundDataset(ByVal sender As Object, ByVal e As Selverix.Communication.Responses.ResponseEventArgs)
         ' Work on a clone, since its DateTime is overwritten here and the timer later marks it
         ' useless. Any response that is not a NowSoundDatasetResponse throws here.
         Dim newdataset As Selverix.Devices.SoundMeasurement.SoundLevelDataset = CType(CType(CType(e.Response, Selverix.Devices.Communication.Responses.NowSoundDatasetResponse).NowSoundDataset, ICloneable).Clone, SoundLevelDataset)
@@ -211,15 +211,15 @@ Public Class SoundDataGraphForm
 
 #Region "Print"
 
-    Private WithEvents GraphPrintDOC As New PrintDocument()
+    Private WithEvents GraphPrintDocument As New PrintDocument()
     Private EverSetUpPrint As Boolean
 
     Private Sub PrintPreviewToolStripButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintPreviewToolStripButton.Click
         Using PrintPreviewDlg As New PrintPreviewDialog()
             With PrintPreviewDlg
                 ' Mono's preview puts its own controller only on a document without a status dialog one.
-                Me.GraphPrintDOC.PrintController = New StandardPrintController()
-                .Document = Me.GraphPrintDOC
+                Me.GraphPrintDocument.PrintController = New StandardPrintController()
+                .Document = Me.GraphPrintDocument
                 .ShowDialog()
             End With
         End Using
@@ -234,18 +234,18 @@ Public Class SoundDataGraphForm
         ' printed.
         If (Me.EverSetUpPrint OrElse Me.SetUpPrint()) Then
             ' A preview or a printer dialog (under Mono) leaves its own controller on the document.
-            Me.GraphPrintDOC.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController())
-            Me.GraphPrintDOC.Print()
+            Me.GraphPrintDocument.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController())
+            Me.GraphPrintDocument.Print()
         End If
     End Sub
 
-    Private Sub GraphPrintDOC_BeginPrint(ByVal sender As Object, ByVal e As PrintEventArgs) Handles GraphPrintDOC.BeginPrint
+    Private Sub GraphPrintDocument_BeginPrint(ByVal sender As Object, ByVal e As PrintEventArgs) Handles GraphPrintDocument.BeginPrint
         ' With OriginAtMargins set, Graphics (0,0) is the top-left of the margins, so PrintPage
         ' places the graph relative to MarginBounds size, not its X and Y.
-        Me.GraphPrintDOC.OriginAtMargins = True
+        Me.GraphPrintDocument.OriginAtMargins = True
     End Sub
 
-    Private Sub GraphPrintDOC_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles GraphPrintDOC.PrintPage
+    Private Sub GraphPrintDocument_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles GraphPrintDocument.PrintPage
         ' Shrink or enlarge to fit inside the margins, keeping the aspect ratio, then center. A
         ' 800x400 plot in 700x1000 margins gives scale 1.143, size 700x350, and offset (0, 325).
         Dim scalex As Double = Me.SoundDataPlot.Width / e.MarginBounds.Width
@@ -260,15 +260,15 @@ Public Class SoundDataGraphForm
         Dim result As DialogResult
         Using newPrintDlg As New PrintDialog()
             With newPrintDlg
-                .Document = Me.GraphPrintDOC
+                .Document = Me.GraphPrintDocument
                 ' Start the dialog from the settings chosen last time.
-                If (Not Me.GraphPrintDOC.PrinterSettings Is Nothing) Then
-                    .PrinterSettings = Me.GraphPrintDOC.PrinterSettings
+                If (Not Me.GraphPrintDocument.PrinterSettings Is Nothing) Then
+                    .PrinterSettings = Me.GraphPrintDocument.PrinterSettings
                 End If
                 result = .ShowDialog()
                 If (result = System.Windows.Forms.DialogResult.OK) Then
                     Me.EverSetUpPrint = True
-                    Me.GraphPrintDOC.PrinterSettings = .PrinterSettings
+                    Me.GraphPrintDocument.PrinterSettings = .PrinterSettings
                 End If
             End With
         End Using

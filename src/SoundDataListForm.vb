@@ -360,25 +360,25 @@ Public Class SoundDataListForm
                         .Count - selectedItem - 1
 
             With .Item(selectedItem)
-                Dim lsa(ListColumn.FinalMember) As String
+                Dim columnTexts(ListColumn.FinalMember) As String
 
-                lsa(ListColumn.Item) = CStr(.Key + 1)
-                lsa(ListColumn.DateTime) = String.Format("{0:d} {0:HH:mm:ss}", .Value.DateTime)
-                lsa(ListColumn.Value) = .Value.Value.ToString
-                lsa(ListColumn.Mode) = SoundLevelDataset.GetRecordKindText(.Value.RecordKind)
-                lsa(ListColumn.TimeWeight) = SoundLevelDataset.GetTimeWeightText(.Value.TimeWeight)
-                lsa(ListColumn.FrequencyWeight) = _
+                columnTexts(ListColumn.Item) = CStr(.Key + 1)
+                columnTexts(ListColumn.DateTime) = String.Format("{0:d} {0:HH:mm:ss}", .Value.DateTime)
+                columnTexts(ListColumn.Value) = .Value.Value.ToString
+                columnTexts(ListColumn.Mode) = SoundLevelDataset.GetRecordKindText(.Value.RecordKind)
+                columnTexts(ListColumn.TimeWeight) = SoundLevelDataset.GetTimeWeightText(.Value.TimeWeight)
+                columnTexts(ListColumn.FrequencyWeight) = _
                          SoundLevelDataset.GetFrequencyWeightText(.Value.FrequencyWeight)
-                lsa(ListColumn.Range) = _
+                columnTexts(ListColumn.Range) = _
                         SoundLevelDataset.GetMeasureRangeText(.Value.Range)
 
-                e.Item = New ListViewItem(lsa(ListColumn.Item))
+                e.Item = New ListViewItem(columnTexts(ListColumn.Item))
 
                 ' Sub-items follow the view's column order and pick their text through each
                 ' column's Tag. A reordered or hidden column therefore still shows its own field.
                 ' Every column's Tag must hold its ListColumn value.
                 For i As Integer = 1 To Me.SoundDataListView.Columns.Count - 1
-                    e.Item.SubItems.Add(lsa(CType(Me.SoundDataListView.Columns(i).Tag, Integer)))
+                    e.Item.SubItems.Add(columnTexts(CType(Me.SoundDataListView.Columns(i).Tag, Integer)))
                 Next
             End With
         End With

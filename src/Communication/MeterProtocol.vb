@@ -28,7 +28,7 @@ Namespace Communication
     SetAlarmSetting          ' Alarm                      Alarm                           ResponseSetAlarmSetting
     GetOffsetSettings        ' -                          9 Double, OffsetPack            ResponseGetOffsetSettings
     SetOffsetSettings        ' 9 Double (range, weight)   9 Double                        ResponseSetOffsetSettings
-    GetDatetime              ' -                          Int64 Date.ToBinary             ResponseGetDateTime
+    GetDateTime              ' -                          Int64 Date.ToBinary             ResponseGetDateTime
     SetDateTime              ' Int64 Date.ToBinary        Int64                           ResponseSetDateTime
     GetMeterConfig           ' -                          Meter.Configuration             ResponseGetMeterConfig
     SetMeterConfig           ' Meter.Configuration        Meter.Configuration             ResponseSetMeterConfig
@@ -108,7 +108,7 @@ Namespace Communication
           RaiseEvent ResponseGetOffsetSettings(Me, answer(OffsetPack.Read(reader)))
         Case RequestCommand.SetOffsetSettings
           RaiseEvent ResponseSetOffsetSettings(Me, answer(OffsetPack.Read(reader)))
-        Case RequestCommand.GetDatetime
+        Case RequestCommand.GetDateTime
           RaiseEvent ResponseGetDateTime(Me, answer(Date.FromBinary(reader.ReadInt64())))
         Case RequestCommand.SetDateTime
           RaiseEvent ResponseSetDateTime(Me, answer(Date.FromBinary(reader.ReadInt64())))

@@ -50,7 +50,7 @@ Namespace NoiseMeasurement
             End Set
         End Property
 
-        Public Property FrequencyWeightPEAK As FrequencyWeight
+        Public Property FrequencyWeightPeak As FrequencyWeight
             Get
                 Return CType(Me.DoseFrequencyWeightPeak, FrequencyWeight)
             End Get

@@ -116,7 +116,7 @@ Namespace NoiseMeasurement
             Next
             heading("Device")
             add("Meter serial", deviceSerial.MeterSerial)
-            add("Microphone serial", deviceSerial.MicrophoneSerail)
+            add("Microphone serial", deviceSerial.MicrophoneSerial)
             add("Dose serial", deviceSerial.DoseSerial)
             With dataset.PlayInfo
                 heading("Run")

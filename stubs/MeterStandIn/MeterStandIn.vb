@@ -177,7 +177,7 @@ Module MeterStandIn
           Next
         End If
         Send(command, Sub(w) OffsetPack.Write(Offsets, w))
-      Case RequestCommand.SetDateTime, RequestCommand.GetDatetime
+      Case RequestCommand.SetDateTime, RequestCommand.GetDateTime
         If command = RequestCommand.SetDateTime Then ClockOffset = Date.FromBinary(reader.ReadInt64()) - Date.Now
         Send(command, Sub(w) w.Write(Clock.ToBinary()))
       Case RequestCommand.SetMeterConfig, RequestCommand.GetMeterConfig, RequestCommand.MemoryQuantity
