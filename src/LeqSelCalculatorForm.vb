@@ -99,10 +99,8 @@ Partial Public Class LeqSelCalculatorForm
 
     Private Sub GetSelectedPeriodOfTime(ByRef firstDateTime As DateTime, ByRef lastDateTime As DateTime)
 
-        Dim selectedSoundDataListItems As List(Of KeyValuePair(Of Integer, SoundLevelDataset)) = SoundDataForm.GetSelectedSoundDataListItem()
-
         ' Aggregate with two functions yields an anonymous type, which is read late-bound below.
-        Dim dateTimes As Object = Aggregate item In selectedSoundDataListItems _
+        Dim dateTimes As Object = Aggregate item In SoundDataForm.GetSelectedSoundDataListItem() _
                                   Into Min(item.Value.DateTime), Max(item.Value.DateTime)
 
         firstDateTime = dateTimes.Min

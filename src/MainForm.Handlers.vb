@@ -360,8 +360,8 @@ Partial Public Class MainForm
         Me.MeterPictureBox.Location = New Point((Me.ClientPanel.Width - Me.MeterPictureBox.Width) \ 2, (Me.ClientPanel.Height - Me.MeterPictureBox.Height) \ 2)
 
         ' Needs Meter.Protocol to exist already, since the display reads from it.
-        Me.MeterLCD = New Selverix.Devices.Display(Me.MeterPictureBox, Me.Meter.Protocol, Me.LcdImage, Me.TransparentCOLOR_LCD)
-        Me.MeterButton = New Selverix.Devices.Button(Me.MeterPictureBox, Me.ButtonImage, Me.TransparentCOLOR_BUTTON)
+        Me.MeterLCD = New Selverix.Devices.Display(Me.MeterPictureBox, Me.Meter.Protocol, LcdImage, TransparentCOLOR_LCD)
+        Me.MeterButton = New Selverix.Devices.Button(Me.MeterPictureBox, ButtonImage, TransparentCOLOR_BUTTON)
         Me.AddHandlerToMeterButton()
     End Sub
 
@@ -467,8 +467,7 @@ Partial Public Class MainForm
     ''' Protocol. Nothing here touches controls, so no UI-thread marshalling is used.
     ''' </summary>
     Private Sub Protocol_ReceiveReport(ByVal sender As Object, ByVal e As Selverix.Communication.Responses.ResponseEventArgs)
-        Dim MyProtocol As Selverix.Devices.Communication.Protocol = DirectCast(sender, Selverix.Devices.Communication.Protocol)
-        MyProtocol.SendRequest(New Selverix.Devices.Communication.Requests.SetQuietModeRequest(Selverix.Devices.Communication.QuietMode.Report))
+        DirectCast(sender, Selverix.Devices.Communication.Protocol).SendRequest(New Selverix.Devices.Communication.Requests.SetQuietModeRequest(Selverix.Devices.Communication.QuietMode.Report))
     End Sub
 #Region "RealTime SoundMeasurement Data"
     Private Sub Protocol_ResponseNowSoundDataset(ByVal sender As Object, ByVal e As Selverix.Communication.Responses.ResponseEventArgs)
@@ -502,8 +501,7 @@ Partial Public Class MainForm
     ''' the event.
     ''' </summary>
     Private Sub Protocol_ResponseEraseMeterData(ByVal sender As Object, ByVal e As Selverix.Communication.Responses.ResponseEventArgs)
-        Dim MyProtocol As Selverix.Devices.Communication.Protocol = DirectCast(sender, Selverix.Devices.Communication.Protocol)
-        MyProtocol.SendRequest(New Selverix.Devices.Communication.Requests.Request(
+        DirectCast(sender, Selverix.Devices.Communication.Protocol).SendRequest(New Selverix.Devices.Communication.Requests.Request(
                                   Selverix.Devices.Communication.RequestCommand.EraseConfirm))
     End Sub
 #End Region ' Erase Meter Data
@@ -565,9 +563,7 @@ Partial Public Class MainForm
 
         ' Clean Tools
         Me.MeterLCD.Dispose()
-        ' MeterButton is disposed through its Selverix.Painting.Image type. The cast throws if it
-        ' is not one.
-        CType(Me.MeterButton, Selverix.Painting.Image).Dispose()
+        Me.MeterButton.Dispose()
         ' Auto record is stopped before the meter is disposed, because AutoStore was built on the
         ' meter's protocol.
         If (Me.AutoStore IsNot Nothing) AndAlso (Me.AutoStore.Enabled = True) Then
@@ -855,9 +851,8 @@ Partial Public Class MainForm
 
         ' Subtracting the offset keeps the meter at the same place on screen once the border and
         ' strips come back.
-        Dim MyLocation As Object = New Point(Me.Location.X - Me.GraphicFormLocationOffset.X, Me.Location.Y - Me.GraphicFormLocationOffset.Y)
+        Dim MyLocation As Point = New Point(Me.Location.X - Me.GraphicFormLocationOffset.X, Me.Location.Y - Me.GraphicFormLocationOffset.Y)
 
-        Dim MyMeterLocation As Point = Me.MeterPictureBox.PointToScreen(Me.MeterPictureBox.Location)
         ' Layout is suspended so that showing the four strips and changing the border settle in
         ' one pass.
         Me.SuspendLayout()
@@ -866,9 +861,8 @@ Partial Public Class MainForm
         Me.TopStatusStrip.Visible = True
         Me.BottomStatusStrip.Visible = True
 
-        ' A default Color is Color.Empty, which clears the transparency key.
-        Dim MyTransparencyKey As Color
-        Me.TransparencyKey = MyTransparencyKey
+        ' Color.Empty clears the transparency key.
+        Me.TransparencyKey = Color.Empty
 
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.ResumeLayout()
@@ -923,9 +917,8 @@ Partial Public Class MainForm
     Private Sub EraseToolStripButton_Click(sender As Object, e As EventArgs) Handles EraseToolStripMenuItem.Click, _
                                                                                     EraseToolStripButton.Click, _
                                                                                     Erase2ToolStripMenuItem.Click
-        Dim MyMessageBoxStyle As MsgBoxStyle = MsgBoxStyle.YesNo Or MsgBoxStyle.Critical
         ' Nothing is sent unless the user answers Yes.
-        If MsgBox(Selverix.Text.EraseWarning, MyMessageBoxStyle, Selverix.Text.Erase) = MsgBoxResult.Yes Then
+        If MsgBox(Selverix.Text.EraseWarning, MsgBoxStyle.YesNo Or MsgBoxStyle.Critical, Selverix.Text.Erase) = MsgBoxResult.Yes Then
             Me.Meter.Protocol.SendRequest(New Selverix.Devices.Communication.Requests.Request(Selverix.Devices.Communication.RequestCommand.EraseMeterData))
         End If
     End Sub

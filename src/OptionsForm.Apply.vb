@@ -200,7 +200,6 @@ Partial Public Class OptionsForm
     Private Sub Apply()
         'PC
         Dim pcAutoLoggingChanged As Boolean = Me.IsPcAutoLoggingChanged
-        Dim updatePcRealTimeGraph As Boolean = Me.IsRealTimeSoundGraphChanged
         Dim updatePcLogDatasetGraph As Boolean = Me.IsSoundLogGraphChanged
         ' Only the hour, minute and second of the picker are kept and the date part is ignored,
         ' e.g. 00:01:30 gives 90 seconds.

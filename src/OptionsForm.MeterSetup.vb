@@ -48,8 +48,6 @@ Partial Public Class OptionsForm
 
     Private ReadOnly Property IsPcSoundLevelChanged() As Boolean
         Get
-            Dim pcAutoRecordInterval As TimeSpan = New TimeSpan(PcAutoRecordSoundIntervalDateTimePicker.Value.Hour, PcAutoRecordSoundIntervalDateTimePicker.Value.Minute, PcAutoRecordSoundIntervalDateTimePicker.Value.Second)
-
             Return IsPcAutoLoggingChanged() OrElse IsRealTimeSoundGraphChanged() OrElse IsSoundLogGraphChanged()
         End Get
     End Property
@@ -528,18 +526,13 @@ Partial Public Class OptionsForm
     End Function
 
     Private Function GetDeviceSerial() As Selverix.Devices.Meter.DeviceSerial
-        Dim newDeviceSerial As Selverix.Devices.Meter.DeviceSerial
-        newDeviceSerial = New Selverix.Devices.Meter.DeviceSerial(MeterSerialTextBox.Text, MicroPhoneSerialTextBox.Text, DoseSerialTextBox.Text)
-        Return newDeviceSerial
+        Return New Selverix.Devices.Meter.DeviceSerial(MeterSerialTextBox.Text, MicroPhoneSerialTextBox.Text, DoseSerialTextBox.Text)
     End Function
 
     Private Function GetMeterConfiguration() As Selverix.Devices.Meter.Configuration
         ' OldMeterConfiguration must already be set, because the SLM and NDM flags have no
         ' controls and are carried over from it.
-        Dim meterConfig As New Selverix.Devices.Meter.Configuration(GetAutoRecord(), GetAutoPlay(), GetDeviceSerial(), OldMeterConfiguration.SLMEnabled, OldMeterConfiguration.NDMEnabled)
-
-
-        Return meterConfig
+        Return New Selverix.Devices.Meter.Configuration(GetAutoRecord(), GetAutoPlay(), GetDeviceSerial(), OldMeterConfiguration.SLMEnabled, OldMeterConfiguration.NDMEnabled)
     End Function
 
     Private Sub Protocol_ResponseGetMeterConfiguration(ByVal sender As Object, ByVal e As Selverix.Communication.Responses.ResponseEventArgs)

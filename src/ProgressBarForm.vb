@@ -42,11 +42,9 @@ Public Class ProgressBarForm
         WorkingProgressBar.Value = intPercentage
     End Sub
 
-    Public Sub ShowProgressBar(ByVal Now As Long, ByVal Max As Long)
-        ' Integer division rounds down: 37 of 150 gives 3700 \ 150 = 24. A Max of zero throws.
-        Dim intPercentage As Integer = CInt((Now * 100 \ Max))
-
-        ShowProgressBar(intPercentage)
+    Public Sub ShowProgressBar(ByVal done As Long, ByVal total As Long)
+        ' Integer division rounds down: 37 of 150 gives 3700 \ 150 = 24. A total of zero throws.
+        ShowProgressBar(CInt(done * 100 \ total))
     End Sub
 
     Private Sub ShowElapsedTime(ByVal objTime As TimeSpan)

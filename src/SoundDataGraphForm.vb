@@ -146,7 +146,7 @@ Public Class SoundDataGraphForm
     Private Sub Protocol_ResponseNowSoundDataset(ByVal sender As Object, ByVal e As Selverix.Communication.Responses.ResponseEventArgs)
         ' Work on a clone, since its DateTime is overwritten here and the timer later marks it
         ' useless. Any response that is not a NowSoundDatasetResponse throws here.
-        Dim newdataset As Selverix.Devices.SoundMeasurement.SoundLevelDataset = CType(CType(CType(e.Response, Selverix.Devices.Communication.Responses.NowSoundDatasetResponse).NowSoundDataset, ICloneable).Clone, SoundLevelDataset)
+        Dim newdataset As Selverix.Devices.SoundMeasurement.SoundLevelDataset = CType(CType(e.Response, Selverix.Devices.Communication.Responses.NowSoundDatasetResponse).NowSoundDataset.Clone, SoundLevelDataset)
         ' Readings are ignored while the timer is stopped, and are stamped with the local receive
         ' time because the tick compares them with Now.
         If (newdataset.IsUseful AndAlso Me.RealtimeSoundGraphTimer.Enabled) Then

@@ -31,24 +31,17 @@ Public Class SoundDataListForm
 
             Select Case Me.SortColumn
                 Case ListColumn.Item
-                    Return CType(x, KeyValuePair(Of Integer, SoundLevelDataset)).Key - _
-                        CType(y, KeyValuePair(Of Integer, SoundLevelDataset)).Key
+                    Return x.Key - y.Key
                 Case ListColumn.DateTime
-                    Return CType(x, KeyValuePair(Of Integer, SoundLevelDataset)).Value.DateTime.CompareTo( _
-                            CType(y, KeyValuePair(Of Integer, SoundLevelDataset)).Value.DateTime)
+                    Return x.Value.DateTime.CompareTo(y.Value.DateTime)
                 Case ListColumn.Value
-                    Return CType(x, KeyValuePair(Of Integer, SoundLevelDataset)).Value.Value.Value. _
-                            CompareTo( _
-                        CType(y, KeyValuePair(Of Integer, SoundLevelDataset)).Value.Value.Value)
+                    Return x.Value.Value.Value.CompareTo(y.Value.Value.Value)
                 Case ListColumn.Mode
-                    Return CType(x, KeyValuePair(Of Integer, SoundLevelDataset)).Value.RecordKind - _
-                        CType(y, KeyValuePair(Of Integer, SoundLevelDataset)).Value.RecordKind
+                    Return x.Value.RecordKind - y.Value.RecordKind
                 Case ListColumn.TimeWeight
-                    Return CType(x, KeyValuePair(Of Integer, SoundLevelDataset)).Value.TimeWeight - _
-                        CType(y, KeyValuePair(Of Integer, SoundLevelDataset)).Value.TimeWeight
+                    Return x.Value.TimeWeight - y.Value.TimeWeight
                 Case ListColumn.FrequencyWeight
-                    Return CType(x, KeyValuePair(Of Integer, SoundLevelDataset)).Value.FrequencyWeight - _
-                        CType(y, KeyValuePair(Of Integer, SoundLevelDataset)).Value.FrequencyWeight
+                    Return x.Value.FrequencyWeight - y.Value.FrequencyWeight
             End Select
         End Function
     End Class
@@ -472,7 +465,7 @@ Public Class SoundDataListForm
                             New ComboBoxItem(SoundLevelDataset.GetTimeWeightText(TimeWeight.None), _
                             0)}).ToArray
 
-                    Me.FrequencyWeightComboBox.DataSource = Me.FrequencyWeightComboBoxItems
+                    Me.FrequencyWeightComboBox.DataSource = SoundDataListForm.FrequencyWeightComboBoxItems
                     Me.LeqSelButton.Enabled = False
             End Select
         End If
