@@ -180,7 +180,7 @@ Partial Public Class NoiseDataListForm
                          ListColumnNames, _
                          My.Settings.NoiseListColumnWidth, My.Settings.NoiseListItemDisplayOrder, My.Settings.NoiseListItemVisible)
       NoiseDataListView.VirtualListSize = 0
-      NoiseListHelper.MakeListColumns(0, SortOrder.Ascending)
+      NoiseListHelper.MakeListColumns(ListColumn.Item, SortOrder.Ascending)
 
       ' Negative stored values keep the form's default position and size.
       If (My.Settings.NoiseDataFormLocation.X >= 0) Then
@@ -253,7 +253,7 @@ Partial Public Class NoiseDataListForm
         NoiseDoseDataset.GetStartReasonText(itm.Value.PlayInfo.StartReason), _
         NoiseDoseDataset.GetEndReasonText(itm.Value.PlayInfo.StopReason) _
       }
-      e.Item = New ListViewItem(listviewItemSubItems(0))
+      e.Item = New ListViewItem(listviewItemSubItems(ListColumn.Item))
       For colIdx As Integer = 1 To NoiseDataListView.Columns.Count - 1
         ' Each column's Tag holds its ListColumn, so subitems are picked by data column rather
         ' than by header position.

@@ -576,7 +576,7 @@ Partial Public Class OptionsForm
                 e.KeyChar = UCase(e.KeyChar)
             Case "A"c To "Z"c
             Case "0"c To "9"c
-            Case ChrW(8)
+            Case ControlChars.Back
             Case Else
                 e.Handled = True
         End Select

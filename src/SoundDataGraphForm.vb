@@ -159,7 +159,7 @@ Public Class SoundDataGraphForm
         With Me.NewRealtimeSoundDataset
             If (Not .IsUseful) Then
                 'do
-            ElseIf (Now < Me.NewRealtimeSoundDataset.DateTime) Then 'SG.New is invalid. maybe time has come to past.
+            ElseIf (Now < Me.NewRealtimeSoundDataset.DateTime) Then ' The new reading is stamped later than Now: the clock went back.
                 Me.RealtimeSoundDatasets.Clear()
                 Me.LastValidSoundDataset.ToUseless()
             ElseIf (Me.LastValidSoundDataset.IsUseful) Then

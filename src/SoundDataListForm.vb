@@ -445,12 +445,12 @@ Public Class SoundDataListForm
 
         If sender Is Me.ModeComboBox Then
             Select Case CType(sender, ComboBox).SelectedIndex
-                Case 0 'dB(A)
+                Case RecordKind.Overall 'dB(A)
                     Me.TimeWeightComboBox.DataSource = SoundDataListForm.TimeWeightComboBoxItems
                     Me.FrequencyWeightComboBox.DataSource = SoundDataListForm.FrequencyWeightComboBoxItems
                     Me.LeqSelButton.Enabled = True
 
-                Case 3 'dB(C-A)
+                Case RecordKind.CMinusA 'dB(C-A)
                     Me.TimeWeightComboBox.DataSource = Nothing
                     ' The first text is skipped, but each value is offset by one, so the remaining
                     ' entries keep the values they have in the full list. For example, the second
@@ -459,7 +459,7 @@ Public Class SoundDataListForm
                         Function(s As String, index As Integer) New ComboBoxItem(s, index + 1)).ToArray
                     Me.LeqSelButton.Enabled = False
 
-                Case 1, 2 'dB or dB(FULL)
+                Case RecordKind.Peak, RecordKind.Full 'dB or dB(FULL)
                     ' For these modes there is a single time-weight entry, and its value is 0.
                     Me.TimeWeightComboBox.DataSource = (New ComboBoxItem() { _
                             New ComboBoxItem(SoundLevelDataset.GetTimeWeightText(TimeWeight.None), _
@@ -506,7 +506,7 @@ Public Class SoundDataListForm
 
     Public Sub CheckLeqSelEnable()
         ' The calculator needs mode index 0 and at least two listed readings.
-        Me.LeqSelButton.Enabled = (Me.ModeComboBox.SelectedIndex = 0 AndAlso _
+        Me.LeqSelButton.Enabled = (Me.ModeComboBox.SelectedIndex = RecordKind.Overall AndAlso _
              Me.SelectedSoundListItems.Count > 1)
 
         ' An open calculator follows the same enabled state, and it is reinitialized whenever it

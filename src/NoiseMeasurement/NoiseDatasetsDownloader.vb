@@ -99,9 +99,9 @@ Public Class NoiseDatasetsDownloader
         End If
     End Sub
     Protected Overrides Sub Protocol_ResponseDeviceInformation(sender As Object, e As Selverix.Communication.Responses.ResponseEventArgs)
-        ' Only step 0 takes the device count. Replies of another type are ignored and keep the
+        ' Only the DeviceInformation step takes the device count. Replies of another type are ignored and keep the
         ' handler attached. NdmCount becomes ItemCount for the base download.
-        If ([Step] = 0) Then
+        If ([Step] = DownloadStep.DeviceInformation) Then
             Dim r As Communication.Responses.DeviceInformationResponse = TryCast(e.Response, Communication.Responses.DeviceInformationResponse)
             If r IsNot Nothing Then
                 RemoveHandlerFromDeviceInformationResponse()
