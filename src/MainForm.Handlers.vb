@@ -1,7 +1,6 @@
 Option Explicit On
 
 Imports Selverix
-Imports Selverix.Config
 Imports Selverix.Text
 Imports Selverix.Communication
 

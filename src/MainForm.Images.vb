@@ -2,9 +2,7 @@ Option Explicit On
 
 Imports System.IO
 Imports Selverix
-Imports Selverix.Scales
 Imports Selverix.Painting
-Imports Selverix.Painting.GdiPlus
 Imports NPlot
 
 Partial Public Class MainForm

@@ -1,7 +1,6 @@
 Option Strict On
 Option Explicit On
 
-Imports Selverix.Devices.Manufacture
 Imports Selverix.Devices.SoundMeasurement
 Imports Mithras.Controls
 

@@ -2,7 +2,6 @@ Imports Selverix.Devices.Communication
 
 Imports System.ComponentModel
 Imports Selverix.Communication
-Imports Selverix.FileControl.NoiseMeasurement
 
 Partial Public Class OptionsForm
     Inherits System.Windows.Forms.Form

@@ -466,7 +466,7 @@ Partial Public Class OptionsForm
     End Property
 
     Private Sub SetMeterConfiguration(ByVal config As Selverix.Devices.Meter.Configuration)
-        ' AutoPlayEveryDayRadioButton.Checked, AutoPlaySpecificDateRadioButton.Checked assing new value
+        ' AutoPlayEveryDayRadioButton.Checked, AutoPlaySpecificDateRadioButton.Checked assign the new value
         MeterAutoLoggingCheckBox.Checked = config.AutoRecord.Enabled
         ' Interval is in seconds, and 10 × 1000 × 1000 is the number of ticks per second. For
         ' example, 90 s is 900,000,000 ticks, which shows as 00:01:30. Only hours, minutes and

@@ -1,4 +1,3 @@
-Imports Selverix.ST130
 Imports Mithras.Controls
 
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

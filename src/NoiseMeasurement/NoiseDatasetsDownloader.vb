@@ -5,7 +5,6 @@ Imports Selverix.Devices.Communication.Responses
 Imports Selverix.Devices.Communication.Requests
 Imports Selverix.Devices.Meter
 Imports Selverix.Devices.NoiseMeasurement
-Imports Selverix.Types
 
 Namespace NoiseMeasurement
 Public Class NoiseDatasetsDownloader

@@ -1,6 +1,5 @@
 Imports System.IO
 Imports Selverix.Devices.Meter
-Imports Selverix.Types
 
 Namespace NoiseMeasurement
 Public Class NoiseDatasetsReader
