@@ -471,7 +471,7 @@ Partial Public Class OptionsForm
         ' Interval is in seconds, and 10 × 1000 × 1000 is the number of ticks per second. For
         ' example, 90 s is 900,000,000 ticks, which shows as 00:01:30. Only hours, minutes and
         ' seconds reach the picker, so a whole day or more is dropped.
-        Dim newValue As TimeSpan = New TimeSpan(CLng(config.AutoRecord.Interval * 10 * 1000 * 1000))
+        Dim newValue As TimeSpan = New TimeSpan(CLng(config.AutoRecord.Interval) * 10 * 1000 * 1000)
         MeterAutoRecordIntervalDateTimePicker.Value = New DateTime(Now.Year, Now.Month, Now.Day, newValue.Hours, newValue.Minutes, newValue.Seconds)
 
         AutoPlayCheckBox.Checked = config.AutoPlay.Enabled

@@ -121,6 +121,8 @@ Public Class OptionsFormTests
         form.OffsetRangeComboBox.SelectedIndex = 0
         form.OffsetNumericUpDown.Value = 1.5D
         form.MeterAutoLoggingCheckBox.Checked = True
+        ' Over 214 s, whose ticks no longer fit in an Integer.
+        form.MeterAutoRecordIntervalDateTimePicker.Value = Date.Today.AddSeconds(301)
         ' As the user: through the picker's own Value, not the program's.
         CType(form.MeterDateDateTimePicker, DateTimePicker).Value = Date.Today.AddDays(10)
         form = Apply(form)
@@ -134,6 +136,7 @@ Public Class OptionsFormTests
         form.OffsetRangeComboBox.SelectedIndex = 2
         Assert.Equal(otherRange, form.OffsetNumericUpDown.Value)
         Assert.True(form.MeterAutoLoggingCheckBox.Checked)
+        Assert.Equal(New TimeSpan(0, 5, 1), form.MeterAutoRecordIntervalDateTimePicker.Value.TimeOfDay)
         Assert.Equal(Date.Today.AddDays(10), form.MeterDateDateTimePicker.Value.Date)
     End Sub
 
